@@ -640,11 +640,11 @@ Module BarCode128
             ' keeps its left half at or to the right of X.
             XX += Spessore
             If Character = 1 Then
-                gfx.DrawLine(PenNere, XX, Y, XX, Y + H)
+                gfx.DrawLine(New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(PenNere.Color.ToArgb()), PenNere.Width), XX, Y, XX, Y + H)
             Else
                 ' White bars are drawn too, so gaps stay white over anything already printed in
                 ' that area.
-                gfx.DrawLine(PenBianche, XX, Y, XX, Y + H)
+                gfx.DrawLine(New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(PenBianche.Color.ToArgb()), PenBianche.Width), XX, Y, XX, Y + H)
             End If
         Next
     End Sub

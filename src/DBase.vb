@@ -411,7 +411,7 @@ Module DBase
         RSElenco.Open(query, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         If RSElenco.EOF = False Then
             'chiede le modifiche
-            Frm_Elenco = New Frm_Elenco
+            Frm_Elenco = New Frmelenco
             VoceElenco(0) = ""
 
             Call riempio_elenco(Frm_Elenco, "", Frm_Elenco.ListView1, "", 0, 0, False, Nothing, 0, True, False, False)
@@ -890,4 +890,20 @@ bb:
         xls.Close()
         xcl.Quit()
     End Sub
+    ''' <summary>
+    ''' La password dell'ini passa com'è: qui non c'è il decodificatore del programma, e l'ini del
+    ''' database di prova la tiene in chiaro.
+    ''' </summary>
+    Public Function DECRIPTA(ByVal Testo As String) As String
+        Return Testo
+    End Function
+    ''' <summary>
+    ''' L'MD5 del testo in esadecimale minuscolo, come XX_Users.PassWord lo tiene.
+    ''' </summary>
+    Public Function getMd5Hash(ByVal Testo As String) As String
+        Using md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
+            Dim Hash() As Byte = md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(Testo))
+            Return String.Concat(Hash.Select(Function(b) b.ToString("x2")))
+        End Using
+    End Function
 End Module

@@ -7,7 +7,7 @@ Imports System.Security.Cryptography
 Partial Public Class FrmMDI
     Inherits Form
 
-    Private Sub EsportaAFattureODDTPerSynolioOCOOPMAGOnetToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EsportaAFattureODDTPerSynolioOCOOPMAGOnetToolStripMenuItem.Click
+    Private Sub EsportaAFattureODDTPerSynolioOCOOPMAGOnetToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.Click
 
         If MsgBox("Si é sicuri di voler avviare la procedura di esportazione dei dati (FATTURE o DDT) verso MAGO.Net?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Esportazione dati") = vbNo Then Exit Sub
 

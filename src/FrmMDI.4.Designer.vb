@@ -144,7 +144,7 @@ Partial Class FrmMDI
         Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
         Me.InviaEmailSDAToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InviaEmailTNTToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DalvoTorToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CreaWEBToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImportazioniToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.FeltrinelliToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.CoopToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -292,7 +292,7 @@ Partial Class FrmMDI
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ToolStripMenuItem20, Me.ToolStripMenuItem12, Me.ToolStripMenuItem9, Me.ImportazioniToolStripMenuItem, Me.ToolStripMenuItem7, Me.ToolStripMenuItem18, Me.ToolStripMenuItem5, Me.MnuGestOrdini, Me.ToolStripMenuItem6, Me.ToolStripMenuItem2, Me.ToolStripMenuItem8, Me.DalvoTorToolStripMenuItem13, Me.MnuStatistiche, Me.ToolStripMenuItem15, Me.ToolStripMenuItem1})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ToolStripMenuItem20, Me.ToolStripMenuItem12, Me.ToolStripMenuItem9, Me.ImportazioniToolStripMenuItem, Me.ToolStripMenuItem7, Me.ToolStripMenuItem18, Me.ToolStripMenuItem5, Me.MnuGestOrdini, Me.ToolStripMenuItem6, Me.ToolStripMenuItem2, Me.ToolStripMenuItem8, Me.CreaWEBToolStripMenuItem13, Me.MnuStatistiche, Me.ToolStripMenuItem15, Me.ToolStripMenuItem1})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1390, 24)
@@ -1068,13 +1068,13 @@ Partial Class FrmMDI
         Me.InviaEmailTNTToolStripMenuItem.Size = New System.Drawing.Size(196, 22)
         Me.InviaEmailTNTToolStripMenuItem.Text = "Invia e-mail TNT"
         '
-        'DalvoTorToolStripMenuItem13
+        'CreaWEBToolStripMenuItem13
         '
-        Me.DalvoTorToolStripMenuItem13.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ImportazioniToolStripMenuItem1, Me.StampaOrdiniDaFeltrinelliOCoopToolStripMenuItem, Me.GestioneOrdiniDaFeltrinelliOCoopToolStripMenuItem, Me.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem, Me.ToolStripSeparator17, Me.CancellazioneOrdiniFeltrinelliOCoopToolStripMenuItem, Me.ToolStripSeparator18, Me.TrasferimentoDatiAFeltrinelliToolStripMenuItem, Me.ElaborazioneContrassegniSDAToolStripMenuItem, Me.ModificaCausaleMagazzinoPerRicevuteFiscaliToolStripMenuItem})
-        Me.DalvoTorToolStripMenuItem13.Name = "DalvoTorToolStripMenuItem13"
-        Me.DalvoTorToolStripMenuItem13.Size = New System.Drawing.Size(67, 20)
-        Me.DalvoTorToolStripMenuItem13.Text = "DalvoTor"
-        Me.DalvoTorToolStripMenuItem13.Visible = False
+        Me.CreaWEBToolStripMenuItem13.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ImportazioniToolStripMenuItem1, Me.StampaOrdiniDaFeltrinelliOCoopToolStripMenuItem, Me.GestioneOrdiniDaFeltrinelliOCoopToolStripMenuItem, Me.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem, Me.ToolStripSeparator17, Me.CancellazioneOrdiniFeltrinelliOCoopToolStripMenuItem, Me.ToolStripSeparator18, Me.TrasferimentoDatiAFeltrinelliToolStripMenuItem, Me.ElaborazioneContrassegniSDAToolStripMenuItem, Me.ModificaCausaleMagazzinoPerRicevuteFiscaliToolStripMenuItem})
+        Me.CreaWEBToolStripMenuItem13.Name = "CreaWEBToolStripMenuItem13"
+        Me.CreaWEBToolStripMenuItem13.Size = New System.Drawing.Size(67, 20)
+        Me.CreaWEBToolStripMenuItem13.Text = "DalvoTor"
+        Me.CreaWEBToolStripMenuItem13.Visible = False
         '
         'ImportazioniToolStripMenuItem1
         '

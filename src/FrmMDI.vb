@@ -149,4 +149,20 @@ Partial Public Class FrmMDI
     ''' BeginInvoke instead.
     ''' </summary>
     Dim LoadingThread As System.Threading.Thread
+
+    Public Sub New()
+        MyBase.New()
+        'Chiamata richiesta da Progettazione Windows Form.
+        InitializeComponent()
+    End Sub
+
+    'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
 End Class

@@ -7,7 +7,7 @@ Partial Public Class Frm_ControlloReparti
     ''' tax summaries. A date already registered is refused, and nothing is written unless the user
     ''' confirms.
     ''' </summary>
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         If Not IsDate(LabelDataImportazione.Text) Then
             MsgBox("Scegliere una data valida")
             Exit Sub

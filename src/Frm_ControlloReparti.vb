@@ -2,7 +2,7 @@ Imports ADODB
 Partial Public Class Frm_ControlloReparti
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim Rs As ADODB.Recordset
         Dim Rs1 As ADODB.Recordset
         Dim sSQL As String

@@ -388,4 +388,27 @@ Module Text
         r.Close()
     End Function
 
+    ''' <summary>
+    ''' La data di oggi.
+    ''' </summary>
+    Public Function Oggi() As Date
+        Return Today
+    End Function
+
+    ''' <summary>
+    ''' Il testo pronto per una stringa SQL tra apici: gli apici sono raddoppiati.
+    ''' </summary>
+    Public Function CtrlSQL(ByVal Testo As String) As String
+        Return Replace(Testo & "", "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Una data gg/mm/aaaa, anche con l'ora, come costante data SQL: '2024-03-15' oppure
+    ''' '2024-03-15 10:30:00'.
+    ''' </summary>
+    Public Function DataXSql(ByVal Dta As String) As String
+        Dim D As Date = CDate(Dta)
+        If D.TimeOfDay.Ticks = 0 Then Return "'" & D.ToString("yyyy-MM-dd") & "'"
+        Return "'" & D.ToString("yyyy-MM-dd HH:mm:ss") & "'"
+    End Function
 End Module
