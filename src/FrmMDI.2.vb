@@ -27,8 +27,9 @@ Partial Public Class FrmMDI
         PercorsoCoop = LeggiINI(fileini, "PERCORSI", "PercorsoCoop")
         Connettidb()
 
+        ' Chi non entra chiude il programma, appena finito il Load.
         If Not Accesso() Then
-            Me.Close()
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Exit Sub
         End If
 
