@@ -246,10 +246,14 @@ Namespace ADODB
             End If
             Colonne.Clear() : Righe.Clear() : Originali.Clear() : Chiavi.Clear() : Modificate.Clear()
             Tabella = Nothing : Nuova = False : Posizione = 0
-            Using cmd = Conn.Comando(Sql, Valori), lettore = cmd.ExecuteReader(CommandBehavior.KeyInfo)
-                Dim schema = lettore.GetSchemaTable()
+            ' Only an updatable recordset asks for the table and its key, as a read-only one needs
+            ' neither (and the driver can't give them for a grouped query).
+            Dim Aggiornabile = LockType = LockTypeEnum.adLockOptimistic OrElse LockType = LockTypeEnum.adLockPessimistic OrElse LockType = LockTypeEnum.adLockBatchOptimistic
+            Using cmd = Conn.Comando(Sql, Valori), lettore = cmd.ExecuteReader(If(Aggiornabile, CommandBehavior.KeyInfo, CommandBehavior.Default))
+                Dim schema = If(Aggiornabile, lettore.GetSchemaTable(), Nothing)
                 For i = 0 To lettore.FieldCount - 1
                     Colonne.Add(New DataColumn(lettore.GetName(i), lettore.GetFieldType(i)))
+                    If Not Aggiornabile Then Continue For
                     Dim riga = schema.Rows(i)
                     If i = 0 AndAlso Not IsDBNull(riga("BaseTableName")) Then Tabella = riga("BaseTableName")
                     If Not IsDBNull(riga("IsKey")) AndAlso riga("IsKey") Then Chiavi.Add(i)

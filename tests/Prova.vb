@@ -71,14 +71,37 @@ Public MustInherit Class Prova
         Return c
     End Function
 
-    ' Le finestre di dialogo sono quelle aperte in modo modale da fuori del programma: a un InputBox
-    ' va il testo in coda, a un MsgBox il tasto in coda ("Yes", "No", "OK"), o OK se la coda è vuota.
+    ''' <summary>Ciò che il test fa in una finestra del programma quando si apre in modo modale.</summary>
+    Protected Azioni As New Queue(Of Action(Of Form))
+    Private Gestite As New HashSet(Of Form)
+
+    ''' <summary>La finestra principale, aperta con il login di ADMIN.</summary>
+    Protected Function ApriMdi() As FrmMDI
+        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("admin")
+        Dim Mdi As New FrmMDI
+        Mdi.Show()
+        Return Mdi
+    End Function
+
+    ''' <summary>Il controllo della finestra con quel nome.</summary>
+    Protected Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Nome As String) As T
+        Return CType(f.Controls.Find(Nome, True)(0), T)
+    End Function
+
+    ' Una finestra del programma aperta in modo modale riceve l'azione in coda; le finestre di
+    ' dialogo (MsgBox, InputBox) ricevono la risposta in coda: a un InputBox il testo, a un MsgBox il
+    ' tasto ("Yes", "No", "OK"), OK se la coda è vuota.
     Private Sub Timer_Tick(sender As Object, e As EventArgs) Handles Timer.Tick
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse f.GetType().Assembly Is GetType(FrmMDI).Assembly OrElse Not f.Visible Then Continue For
-            Timer.Stop()
-            Dim Testo = TestoDi(f)
-            Messaggi.Add(Testo)
+            If Not f.Modal OrElse Not f.Visible OrElse Gestite.Contains(f) Then Continue For
+            If f.GetType().Assembly Is GetType(FrmMDI).Assembly Then
+                If Azioni.Count = 0 Then Continue For
+                Gestite.Add(f)
+                Azioni.Dequeue()(f)
+                Exit For
+            End If
+            Gestite.Add(f)
+            Messaggi.Add(TestoDi(f))
             Dim Risposta = If(Risposte.Count > 0, Risposte.Dequeue(), "OK")
             Dim Casella = Controlli(f).OfType(Of TextBox).FirstOrDefault()
             Dim Tasti = Controlli(f).OfType(Of Button).ToList()
@@ -90,7 +113,6 @@ Public MustInherit Class Prova
                 Dim Tasto = Tasti.FirstOrDefault(Function(b) b.DialogResult = Scelta)
                 If Tasto IsNot Nothing Then Tasto.PerformClick() Else f.DialogResult = Scelta
             End If
-            Timer.Start()
             Exit For
         Next
     End Sub
