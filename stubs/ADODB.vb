@@ -127,6 +127,13 @@ Namespace ADODB
             Sql = Regex.Replace(Sql, "\b(\w+)\s*=\s*convert\s*\(\s*varchar\s*,\s*GETDATE\(\)\s*,\s*(103|108)\s*\)",
                                 Function(m) "DATE_FORMAT(NOW(), '" & If(m.Groups(2).Value = "103", "%d/%m/%Y", "%H:%i:%s") & "') AS " & m.Groups(1).Value,
                                 RegexOptions.IgnoreCase)
+            ' A HAVING on the grouped columns, which MariaDB can't resolve, becomes part of the WHERE.
+            Dim Having = Regex.Match(Sql, "\s*Group\s+By\s+(.+?)\s+having\s+(.+)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If Having.Success AndAlso Not Regex.IsMatch(Having.Groups(2).Value, "\b(sum|count|avg|min|max)\s*\(", RegexOptions.IgnoreCase) Then
+                Dim Prima = Sql.Substring(0, Having.Index)
+                Prima &= If(Regex.IsMatch(Prima, "\bwhere\b", RegexOptions.IgnoreCase), " and ", " where ")
+                Sql = Prima & Having.Groups(2).Value & " Group By " & Having.Groups(1).Value
+            End If
             Dim Top = Regex.Match(Sql, "^\s*select\s+top\s+(\d+)\s+", RegexOptions.IgnoreCase)
             If Top.Success Then Sql = "Select " & Sql.Substring(Top.Length) & " LIMIT " & Top.Groups(1).Value
             Return Sql

@@ -33,6 +33,7 @@ Public MustInherit Class Prova
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
+        If ErroreAzione IsNot Nothing Then Throw New Exception("Azione nella finestra", ErroreAzione)
     End Sub
 
     ''' <summary>Un comando SQL sul database di prova (DalvoTor, CreaWEB o ValroMex).</summary>
@@ -74,6 +75,7 @@ Public MustInherit Class Prova
     ''' <summary>Ciò che il test fa in una finestra del programma quando si apre in modo modale.</summary>
     Protected Azioni As New Queue(Of Action(Of Form))
     Private Gestite As New HashSet(Of Form)
+    Private ErroreAzione As Exception
 
     ''' <summary>La finestra principale, aperta con il login di ADMIN.</summary>
     Protected Function ApriMdi() As FrmMDI
@@ -97,7 +99,13 @@ Public MustInherit Class Prova
             If f.GetType().Assembly Is GetType(FrmMDI).Assembly Then
                 If Azioni.Count = 0 Then Continue For
                 Gestite.Add(f)
-                Azioni.Dequeue()(f)
+                Try
+                    Azioni.Dequeue()(f)
+                Catch ex As Exception
+                    ' Rilanciato alla fine del test: qui finirebbe nel ciclo dei messaggi.
+                    ErroreAzione = ex
+                    f.Close()
+                End Try
                 Exit For
             End If
             Gestite.Add(f)
