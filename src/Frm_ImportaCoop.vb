@@ -150,7 +150,7 @@ Public Class Frm_ImportaCoop
 
         Appx.Workbooks.Close()
         Appx.Quit()
-        Runtime.InteropServices.Marshal.ReleaseComObject(Appx)
+        Appx = Nothing
 
         Application.DoEvents()
         Cursor.Current = Cursors.Default
@@ -164,7 +164,7 @@ Public Class Frm_ImportaCoop
 
             For Each foundFile As String In .GetFiles(PercorsoCoop)
                 ' Only the bare file name is listed; the import joins it back onto PercorsoCoop.
-                Appoggio = Replace(foundFile, PercorsoCoop & "\", "")
+                Appoggio = Path.GetFileName(foundFile)
                 'scarta il file se inizia con
                 If Appoggio.Substring(0, 2) <> "~$" Then
                     List1.Items.Add(Appoggio)
