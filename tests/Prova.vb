@@ -24,12 +24,14 @@ Public MustInherit Class Prova
         ServerXXX = "127.0.0.1" : DataBaseXXX = "DalvoTor" : UserXXX = "dalvotor" : PasswordXXX = "dalvotor" : DriverXXX = "{MariaDB Unicode}"
         Connettidb()
         NomeUtente = "ADMIN" : TipoUtente = 1
+        ' Una sola istanza della classe per tutti i suoi test, e le finestre predefinite (My.Forms) restano.
+        Risposte.Clear() : Messaggi.Clear() : Azioni.Clear() : Gestite.Clear() : Viste.Clear() : ErroreAzione = Nothing
         Timer.Start()
     End Sub
 
     <TearDown>
     Public Sub Chiudi()
-        Timer.Stop()
+        Timer.Stop() : Console.WriteLine("MESSAGGI: " & String.Join(" | ", Messaggi))
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
@@ -75,6 +77,7 @@ Public MustInherit Class Prova
     ''' <summary>Ciò che il test fa in una finestra del programma quando si apre in modo modale.</summary>
     Protected Azioni As New Queue(Of Action(Of Form))
     Private Gestite As New HashSet(Of Form)
+    Private Viste As New HashSet(Of Form)
     Private ErroreAzione As Exception
 
     ''' <summary>La finestra principale, aperta con il login di ADMIN.</summary>
@@ -97,15 +100,21 @@ Public MustInherit Class Prova
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Not f.Visible OrElse Gestite.Contains(f) Then Continue For
             If f.GetType().Assembly Is GetType(FrmMDI).Assembly Then
-                If Azioni.Count = 0 Then Continue For
+                ' Al primo passaggio la finestra può essere ancora nel suo Load o GotFocus (un DoEvents).
+                If Azioni.Count = 0 OrElse Viste.Add(f) Then Continue For
                 Gestite.Add(f)
-                Try
-                    Azioni.Dequeue()(f)
-                Catch ex As Exception
-                    ' Rilanciato alla fine del test: qui finirebbe nel ciclo dei messaggi.
-                    ErroreAzione = ex
-                    f.Close()
-                End Try
+                ' Fuori dal Tick: sotto Mono il timer non scatta finché il suo Tick è in corso, e
+                ' l'azione può aprire altre finestre di dialogo.
+                Dim Azione = Azioni.Dequeue()
+                f.BeginInvoke(Sub()
+                                  Try
+                                      Azione(f)
+                                  Catch ex As Exception
+                                      ' Rilanciato alla fine del test: qui finirebbe nel ciclo dei messaggi.
+                                      ErroreAzione = ex
+                                      f.Close()
+                                  End Try
+                              End Sub)
                 Exit For
             End If
             Gestite.Add(f)
