@@ -82,7 +82,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Public Function Open(ByVal NomeFile As String) As Workbook
-            App.Attivo = New Workbook(New XLWorkbook(NomeFile))
+            ' Excel takes Windows paths: here the folders are split by '/'.
+            App.Attivo = New Workbook(New XLWorkbook(NomeFile.Replace("\"c, Path.DirectorySeparatorChar)))
             Return App.Attivo
         End Function
 
