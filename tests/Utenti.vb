@@ -1,0 +1,72 @@
+Imports System.Reflection
+Imports System.Drawing
+
+Public Class Utenti
+    Inherits Prova
+
+    ''' <summary>Un tasto funzione premuto nella finestra (KeyPreview la fa passare prima delle caselle).</summary>
+    Private Shared Sub Tasto(ByVal f As Form, ByVal k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
+    End Sub
+
+    Private Shared Function Codici(ByVal f As Form) As String()
+        Return Ctl(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()
+    End Function
+
+    Private Shared Sub Apri(ByVal f As Form, ByVal Codice As String)
+        Dim Elenco = Ctl(Of ListView)(f, "ListView1")
+        Elenco.SelectedItems.Clear()
+        Elenco.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = Codice).Selected = True
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Elenco, {EventArgs.Empty})
+    End Sub
+
+    <Test>
+    Public Sub UnUtenteAggiuntoRinominatoECancellato()
+        Dim Mdi = ApriMdi()
+        Dim Passi As New List(Of String)
+        Risposte.Enqueue("Yes")
+        Azioni.Enqueue(Sub(f)
+                           Passi.Add(String.Join(",", Codici(f)))
+                           Ctl(Of Button)(f, "CmdNuovo").PerformClick()
+                           Ctl(Of TextBox)(f, "TextBox1").Text = "ROSSI"
+                           Ctl(Of TextBox)(f, "TextBox2").Text = "Mario Rossi"
+                           Tasto(f, Keys.F9)
+                           Passi.Add(String.Join(",", Codici(f)) & " " & Valore("SELECT Nome FROM XX_Users WHERE Codice = 'ROSSI'"))
+                           Apri(f, "ROSSI")
+                           Passi.Add(Ctl(Of TextBox)(f, "TextBox2").Text)
+                           Ctl(Of TextBox)(f, "TextBox2").Text = "Mario Bianchi"
+                           Ctl(Of Button)(f, "CmdRegistra").PerformClick()
+                           Passi.Add(Valore("SELECT Nome FROM XX_Users WHERE Codice = 'ROSSI'"))
+                           Apri(f, "ROSSI")
+                           Tasto(f, Keys.F3)
+                           Passi.Add(String.Join(",", Codici(f)) & " " & Valore("SELECT COUNT(*) FROM XX_Users WHERE Codice = 'ROSSI'"))
+                           Tasto(f, Keys.F10)
+                       End Sub)
+        Mdi.MnuUtenti.PerformClick()
+
+        Assert.That(Passi, [Is].EqualTo({"ADMIN", "ADMIN,ROSSI Mario Rossi", "Mario Rossi", "Mario Bianchi", "ADMIN 0"}))
+        Assert.That(Messaggi.Skip(2), [Is].EqualTo({"Si é sicuri di voler cancellare il record corrente?"}))
+    End Sub
+
+    <Test>
+    Public Sub CodiceVuotoODoppioRifiutato()
+        Dim Mdi = ApriMdi()
+        Dim Colore As Color
+        Azioni.Enqueue(Sub(f)
+                           Ctl(Of Button)(f, "CmdNuovo").PerformClick()
+                           Ctl(Of TextBox)(f, "TextBox2").Text = "Senza codice"
+                           Ctl(Of Button)(f, "CmdRegistra").PerformClick()
+                           Colore = Ctl(Of TextBox)(f, "TextBox1").BackColor
+                           Ctl(Of TextBox)(f, "TextBox1").Text = "ADMIN"
+                           Ctl(Of Button)(f, "CmdRegistra").PerformClick()
+                           Tasto(f, Keys.F7)
+                           Assert.That(Ctl(Of GroupBox)(f, "GroupBox1").Visible, [Is].True)
+                           f.Close()
+                       End Sub)
+        Mdi.MnuUtenti.PerformClick()
+
+        Assert.That(Colore, [Is].EqualTo(Color.Yellow))
+        Assert.That(Messaggi.Skip(2), [Is].EqualTo({"I campi obbligatori devono essere riempiti", "Questo codice è già presente nella tabella!"}))
+        Assert.That(Righe("SELECT Codice, Nome FROM XX_Users").Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"ADMIN Amministratore"}))
+    End Sub
+End Class
