@@ -254,8 +254,10 @@ Namespace ADODB
             Colonne.Clear() : Righe.Clear() : Originali.Clear() : Chiavi.Clear() : Modificate.Clear()
             Tabella = Nothing : Nuova = False : Posizione = 0
             ' Only an updatable recordset asks for the table and its key, as a read-only one needs
-            ' neither (and the driver can't give them for a grouped query).
-            Dim Aggiornabile = LockType = LockTypeEnum.adLockOptimistic OrElse LockType = LockTypeEnum.adLockPessimistic OrElse LockType = LockTypeEnum.adLockBatchOptimistic
+            ' neither. A grouped query has no one row to write back, and the driver crashes when
+            ' asked for its key: it is read-only, whatever the lock.
+            Dim Aggiornabile = (LockType = LockTypeEnum.adLockOptimistic OrElse LockType = LockTypeEnum.adLockPessimistic OrElse LockType = LockTypeEnum.adLockBatchOptimistic) AndAlso
+                Not Regex.IsMatch(Sql, "\bGROUP\s+BY\b", RegexOptions.IgnoreCase)
             Using cmd = Conn.Comando(Sql, Valori), lettore = cmd.ExecuteReader(If(Aggiornabile, CommandBehavior.KeyInfo, CommandBehavior.Default))
                 Dim schema = If(Aggiornabile, lettore.GetSchemaTable(), Nothing)
                 For i = 0 To lettore.FieldCount - 1
