@@ -31,7 +31,9 @@ Public MustInherit Class Prova
 
     <TearDown>
     Public Sub Chiudi()
-        Timer.Stop() : Console.WriteLine("MESSAGGI: " & String.Join(" | ", Messaggi))
+        Timer.Stop()
+        ' I testi delle finestre di dialogo, nel registro del test.
+        Console.WriteLine("Messaggi: " & String.Join(" | ", Messaggi))
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
