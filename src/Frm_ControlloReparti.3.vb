@@ -31,7 +31,6 @@ Partial Public Class Frm_ControlloReparti
         Loop
         Rec_Negozi.Close()
         ComboBox1.SelectedIndex = 0
-        DateTimePicker1.Value = Today
         DateTimePicker1_ValueChanged(DateTimePicker1, EventArgs.Empty)
     End Sub
 

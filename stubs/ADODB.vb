@@ -290,18 +290,19 @@ Namespace ADODB
             End Get
         End Property
 
+        ' Moving off a new or edited row saves it, as ADO does (Update does nothing otherwise).
         Public Sub MoveFirst()
-            Salva()
+            Update()
             Posizione = 0
         End Sub
 
         Public Sub MoveNext()
-            Salva()
+            Update()
             If Posizione < Righe.Count Then Posizione += 1
         End Sub
 
         Public Sub AddNew()
-            Salva()
+            Update()
             Dim riga(Colonne.Count - 1) As Object
             For i = 0 To riga.Length - 1
                 riga(i) = DBNull.Value
@@ -361,10 +362,6 @@ Namespace ADODB
             If Chiavi.Count = 0 Then Throw New InvalidOperationException("La tabella " & Tabella & " non ha chiave")
             Return " WHERE " & String.Join(" AND ", Chiavi.Select(Function(i) "`" & Colonne(i).ColumnName & "` = ?"))
         End Function
-
-        Private Sub Salva()
-            If Nuova OrElse Modificate.Count > 0 Then Update()
-        End Sub
 
         Friend Function Indice(ByVal Index As Object) As Integer
             If TypeOf Index Is String Then

@@ -3,10 +3,8 @@ Public Class Avvio
 
     <Test>
     Public Sub LoginAccettatoMostraIMenuDeiLavori()
-        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("admin")
         NomeUtente = "" : TipoUtente = 0
-        Dim Mdi As New FrmMDI
-        Mdi.Show()
+        Dim Mdi = ApriMdi()
         Assert.That(Mdi.IsDisposed, [Is].False)
         Assert.That(NomeUtente, [Is].EqualTo("ADMIN"))
         Assert.That(TipoUtente, [Is].EqualTo(1))
@@ -19,10 +17,8 @@ Public Class Avvio
 
     <Test>
     Public Sub PasswordErrataNonEntra()
-        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("sbagliata")
         NomeUtente = ""
-        Dim Mdi As New FrmMDI
-        Mdi.Show()
+        Dim Mdi = ApriMdi("ADMIN", "sbagliata")
         Application.DoEvents()
         Assert.That(NomeUtente, [Is].EqualTo(""))
         Assert.That(Messaggi, Has.Some.Contains("Utente o password errati"))

@@ -21,15 +21,11 @@ Public Class CambioPassword
         Assert.That(Messaggi.Last(), Does.Contain("Password modificata con successo"))
         Mdi.Dispose()
 
-        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("admin")
         NomeUtente = ""
-        Dim Rifiutato As New FrmMDI
-        Rifiutato.Show()
+        ApriMdi("ADMIN", "admin")
         Application.DoEvents()
         Assert.That(NomeUtente, [Is].EqualTo(""))
-        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("nuovapassword")
-        Dim Accettato As New FrmMDI
-        Accettato.Show()
+        ApriMdi("ADMIN", "nuovapassword")
         Assert.That(NomeUtente, [Is].EqualTo("ADMIN"))
     End Sub
 

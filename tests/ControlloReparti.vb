@@ -23,9 +23,6 @@ Public Class ControlloReparti
 
     <Test>
     Public Sub SettimanaRiepilogoERegistrazioneDelGiorno()
-        For Each f In Directory.GetFiles(".", "Cartel*.xlsx")
-            File.Delete(f)
-        Next
         Dim Mdi = ApriMdi()
         Dim Visti As New List(Of String)
         Risposte.Enqueue("Yes")

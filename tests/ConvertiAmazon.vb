@@ -9,9 +9,6 @@ Public Class ConvertiAmazon
     Public Sub ElencaRegistraFiltraEdEsportaICodici()
         Esegui("INSERT INTO MA_Items (Item, Description, Disabled) VALUES ('A001', 'Agenda blu', 0), ('B002', 'Borsa rossa', 0), ('C003', 'Calendario', 1)")
         Esegui("INSERT INTO XX_Items_Amazon VALUES ('B002', 'AMZ-B')")
-        For Each f In Directory.GetFiles(".", "Cartel*.xlsx")
-            File.Delete(f)
-        Next
         Dim Mdi = ApriMdi()
         Dim Elenco As New List(Of String)
         Azioni.Enqueue(Sub(f)

@@ -67,9 +67,7 @@ Public Class Corrispettivi
     Public Sub UnUtenteDelNegozioVedeSoloIlSuo()
         Esegui("INSERT INTO XX_Users (Codice, Nome, PassWord, TipoUtente, CodContabilità) VALUES ('ROMA', 'Cassa Roma', ?, 3, 'Roma')", getMd5Hash("romaroma"))
         Esegui("INSERT INTO XX_IncassiNegozi (Negozio, Data, TotIncasso) VALUES (1, ?, 300), (2, ?, 700)", Lunedì, Lunedì)
-        Risposte.Enqueue("ROMA") : Risposte.Enqueue("romaroma")
-        Dim Mdi As New FrmMDI
-        Mdi.Show()
+        Dim Mdi = ApriMdi("ROMA", "romaroma")
         Azioni.Enqueue(Sub(f)
                            Assert.That(Ctl(Of ComboBox)(f, "ComboBox1").Enabled, [Is].False)
                            Assert.That(Ctl(Of MstGrid)(f, "Grd").Cell(1, 1).Text, [Is].EqualTo("700"))

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class IncassiPOS
     Inherits Prova
 
@@ -15,7 +13,7 @@ Public Class IncassiPOS
         Azioni.Enqueue(Sub(f)
                            Dim Date1 = Ctl(Of ListView)(f, "ListView1")
                            Date1.Items(0).Selected = True
-                           GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Date1, {EventArgs.Empty})
+                           Solleva(Date1, "OnClick", EventArgs.Empty)
                            Dim Righe2 = Ctl(Of ListView)(f, "ListView2")
                            Ctl(Of Button)(f, "Button8").PerformClick()
                            Assert.That(Righe2.Items.Cast(Of ListViewItem).Select(Function(i) i.Checked), [Is].EqualTo({True, True, False}))

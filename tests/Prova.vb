@@ -18,6 +18,10 @@ Public MustInherit Class Prova
     <SetUp>
     Public Sub Prepara()
         Directory.SetCurrentDirectory(TestContext.CurrentContext.TestDirectory)
+        ' Le cartelle di lavoro che lo stand-in di Excel ha salvato nei test precedenti.
+        For Each f In Directory.GetFiles(".", "Cartel*.xlsx")
+            File.Delete(f)
+        Next
         Dim p = Process.Start(New ProcessStartInfo("mariadb", "--no-defaults -S " & Cartella & "/mariadb.sock -u root --default-character-set=utf8mb4 -e ""DROP DATABASE IF EXISTS DalvoTor; DROP DATABASE IF EXISTS CreaWEB; DROP DATABASE IF EXISTS ValroMex; SOURCE " & Path.GetFullPath(Schema) & ";""") With {.UseShellExecute = False})
         p.WaitForExit()
         Assert.That(p.ExitCode, [Is].EqualTo(0), "schema")
@@ -82,13 +86,18 @@ Public MustInherit Class Prova
     Private Viste As New HashSet(Of Form)
     Private ErroreAzione As Exception
 
-    ''' <summary>La finestra principale, aperta con il login di ADMIN.</summary>
-    Protected Function ApriMdi() As FrmMDI
-        Risposte.Enqueue("ADMIN") : Risposte.Enqueue("admin")
+    ''' <summary>La finestra principale, aperta con il login dell'utente (ADMIN se non è detto).</summary>
+    Protected Function ApriMdi(Optional ByVal Codice As String = "ADMIN", Optional ByVal Password As String = "admin") As FrmMDI
+        Risposte.Enqueue(Codice) : Risposte.Enqueue(Password)
         Dim Mdi As New FrmMDI
         Mdi.Show()
         Return Mdi
     End Function
+
+    ''' <summary>Un evento del controllo come lo solleva l'utente, dal suo metodo On... (OnClick, OnKeyDown, ...).</summary>
+    Protected Shared Sub Solleva(ByVal c As Control, ByVal Metodo As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(Metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
 
     ''' <summary>Il controllo della finestra con quel nome.</summary>
     Protected Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Nome As String) As T

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Drawing
 
 Public Class Utenti
@@ -6,7 +5,7 @@ Public Class Utenti
 
     ''' <summary>Un tasto funzione premuto nella finestra (KeyPreview la fa passare prima delle caselle).</summary>
     Private Shared Sub Tasto(ByVal f As Form, ByVal k As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
+        Solleva(f, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
     Private Shared Function Codici(ByVal f As Form) As String()
@@ -17,7 +16,7 @@ Public Class Utenti
         Dim Elenco = Ctl(Of ListView)(f, "ListView1")
         Elenco.SelectedItems.Clear()
         Elenco.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = Codice).Selected = True
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Elenco, {EventArgs.Empty})
+        Solleva(Elenco, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
     <Test>
