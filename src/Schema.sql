@@ -469,7 +469,8 @@ CREATE TABLE MA_TaxJournalSummaries (
 CREATE TABLE XX_Users (
   Codice VARCHAR(50) NOT NULL,
   Nome VARCHAR(255) NOT NULL DEFAULT '',
-  PassWord VARCHAR(255) NOT NULL DEFAULT '',
+  -- MD5 della password vuota: un utente aggiunto da File > Utenti entra senza password.
+  PassWord VARCHAR(255) NOT NULL DEFAULT 'd41d8cd98f00b204e9800998ecf8427e',
   TipoUtente INT NOT NULL DEFAULT 0,
   CodContabilità VARCHAR(255) NOT NULL DEFAULT '',
   PRIMARY KEY (Codice)

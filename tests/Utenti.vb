@@ -68,4 +68,30 @@ Public Class Utenti
         Assert.That(Messaggi.Skip(2), [Is].EqualTo({"I campi obbligatori devono essere riempiti", "Questo codice è già presente nella tabella!"}))
         Assert.That(Righe("SELECT Codice, Nome FROM XX_Users").Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"ADMIN Amministratore"}))
     End Sub
+
+    <Test>
+    Public Sub UnUtenteAggiuntoEntraConLaPasswordVuotaESeNeDaUna()
+        Dim Mdi = ApriMdi()
+        Azioni.Enqueue(Sub(f)
+                           Ctl(Of Button)(f, "CmdNuovo").PerformClick()
+                           Ctl(Of TextBox)(f, "TextBox1").Text = "ROSSI"
+                           Ctl(Of TextBox)(f, "TextBox2").Text = "Mario Rossi"
+                           Tasto(f, Keys.F9)
+                           Tasto(f, Keys.F10)
+                       End Sub)
+        Mdi.MnuUtenti.PerformClick()
+        Mdi.Dispose()
+
+        NomeUtente = ""
+        Mdi = ApriMdi("ROSSI", "")
+        Assert.That(NomeUtente, [Is].EqualTo("ROSSI"))
+        Azioni.Enqueue(Sub(f)
+                           Ctl(Of TextBox)(f, "PasswordTextBox").Text = ""
+                           Ctl(Of TextBox)(f, "TextBox1").Text = "passwordrossi"
+                           Ctl(Of TextBox)(f, "TextBox2").Text = "passwordrossi"
+                           Ctl(Of Button)(f, "Ok").PerformClick()
+                       End Sub)
+        Mdi.CambiaPasswordToolStripMenuItem.PerformClick()
+        Assert.That(Valore("SELECT PassWord FROM XX_Users WHERE Codice = 'ROSSI'"), [Is].EqualTo(getMd5Hash("passwordrossi")))
+    End Sub
 End Class
