@@ -34,6 +34,7 @@ Module Mod_Grid
     If TipoInput = 100 Then TipoInput += GrdDec
     GrdNChr(Colonna) = L
     GrdLock(Colonna) = Bloccata
+    Grd.Column(Colonna).Locked = Bloccata
     ' GrdTipo is Byte, so a type above 255 overflows here.
     GrdTipo(Colonna) = TipoInput
     'definisce il titolo delle colonne

@@ -11,10 +11,14 @@ Public Class ConvertiAmazon
         Esegui("INSERT INTO XX_Items_Amazon VALUES ('B002', 'AMZ-B')")
         Dim Mdi = ApriMdi()
         Dim Elenco As New List(Of String)
+        Dim Bloccate As String = ""
         Azioni.Enqueue(Sub(f)
                            Dim Grd = Ctl(Of MstGrid)(f, "Grd")
                            Assert.That(Grd.RowCount, [Is].EqualTo(3))
                            Assert.That(Grd.Cell(0, 2).Text, [Is].EqualTo("Codice AMAZON"))
+                           Digita(Grd, 1, 0, "Z999")
+                           Digita(Grd, 1, 1, "Agenda rossa")
+                           Bloccate = Grd.Cell(1, 0).Text & " " & Grd.Cell(1, 1).Text & " " & Valore("SELECT COUNT(*) FROM XX_Items_Amazon")
                            Digita(Grd, 1, 2, "AMZ-A")
                            Digita(Grd, 2, 2, "AMZ-B2")
                            Ctl(Of TextBox)(f, "TextBox1").Text = "borsa"
@@ -27,6 +31,7 @@ Public Class ConvertiAmazon
                        End Sub)
         Mdi.GestioneTabellaConversioneArticoliToolStripMenuItem.PerformClick()
 
+        Assert.That(Bloccate, [Is].EqualTo("A001 Agenda blu 1"))
         Assert.That(Elenco, [Is].EqualTo({"B002=AMZ-B2"}))
         Assert.That(Righe("SELECT Item, Amazon FROM XX_Items_Amazon ORDER BY Item").Select(Function(r) r(0) & "=" & r(1)), [Is].EqualTo({"A001=AMZ-A", "B002=AMZ-B2"}))
         Using Libro As New XLWorkbook(Directory.GetFiles(".", "Cartel*.xlsx").Single())

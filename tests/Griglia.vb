@@ -4,7 +4,8 @@ Imports BaiqiSoft.GridControl
 Public Module Griglia
     Public Sub Digita(ByVal Grd As MstGrid, ByVal Riga As Integer, ByVal Colonna As Integer, ByVal Testo As String)
         Grd.CurrentCell = Grd(Colonna, Riga)
-        Grd.BeginEdit(True)
+        ' Una cella bloccata non entra in modifica.
+        If Not Grd.BeginEdit(True) Then Return
         Grd.EditingControl.Text = Testo
         Grd.EndEdit()
     End Sub
