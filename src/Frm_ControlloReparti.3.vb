@@ -107,6 +107,17 @@ Partial Public Class Frm_ControlloReparti
     End Sub
 
     ''' <summary>
+    ''' Un clic su una cella di Grd o di Grd3 fa della sua colonna quella corrente in entrambe le
+    ''' griglie, e mette la data della colonna (riga 0 di Grd) in LabelDataImportazione.
+    ''' </summary>
+    Private Sub Grd_Click(sender As Object, e As EventArgs) Handles Grd.Click, Grd3.Click
+        Dim Giorno As Integer = sender.CurrentColIndex
+        Grd.CurrentColIndex = Giorno
+        Grd3.CurrentColIndex = Giorno
+        LabelDataImportazione.Text = Grd.Cell(0, Giorno).Text
+    End Sub
+
+    ''' <summary>
     ''' Apre la query con i parametri del negozio scelto e della settimana da Lunedì a domenica.
     ''' </summary>
     Private Function ApriSettimana(ByVal Sql As String) As ADODB.Recordset

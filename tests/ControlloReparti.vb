@@ -27,10 +27,16 @@ Public Class ControlloReparti
         Dim Visti As New List(Of String)
         Risposte.Enqueue("Yes")
         Azioni.Enqueue(Sub(f)
-                           Ctl(Of DateTimePicker)(f, "DateTimePicker1").Value = Giorno
+                           Ctl(Of DateTimePicker)(f, "DateTimePicker1").Value = Giorno.AddDays(1)
                            Dim Grd = Ctl(Of MstGrid)(f, "Grd")
                            Dim Grd3 = Ctl(Of MstGrid)(f, "Grd3")
                            Visti.Add(Grd.Cell(0, 1).Text & " " & Grd.CurrentColIndex & " " & Ctl(Of Label)(f, "LabelDataImportazione").Text)
+                           ' Il giorno da registrare scelto con un clic sulla sua colonna.
+                           Dim Cella = Grd3.GetCellDisplayRectangle(3, 0, False)
+                           Solleva(Grd3, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Cella.X + 5, Cella.Y + 5, 0))
+                           Solleva(Grd3, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, Cella.X + 5, Cella.Y + 5, 0))
+                           Solleva(Grd3, "OnClick", EventArgs.Empty)
+                           Visti.Add(Grd.CurrentColIndex & " " & Ctl(Of Label)(f, "LabelDataImportazione").Text)
                            Visti.Add(String.Join(" ", Enumerable.Range(1, 10).Select(Function(r) Grd.Cell(r, 3).Text)))
                            Visti.Add(String.Join(" ", {0, 1, 3}.Select(Function(r) Grd3.Cell(r, 3).Text)))
                            Ctl(Of Button)(f, "Button3").PerformClick()
@@ -40,7 +46,7 @@ Public Class ControlloReparti
                        End Sub)
         Mdi.IncassiNegoziToolStripMenuItem.PerformClick()
 
-        Assert.That(Visti, [Is].EqualTo({"11/03/2024 3 13/03/2024", "122,00 0,00 0,00 0,00 104,00 226,00 0,00 50,00 0,00 0,00", "5,00 12,20 293,20"}))
+        Assert.That(Visti, [Is].EqualTo({"11/03/2024 4 14/03/2024", "3 13/03/2024", "122,00 0,00 0,00 0,00 104,00 226,00 0,00 50,00 0,00 0,00", "5,00 12,20 293,20"}))
         Using Libro As New XLWorkbook(Directory.GetFiles(".", "Cartel*.xlsx").Single())
             Dim Riepilogo = Libro.Worksheet("Riepilogo mensile")
             Assert.That({"B1", "C1", "B2", "B6", "B7", "B9", "B12", "B13", "C4"}.Select(Function(c) Riepilogo.Cell(c).Value.ToString()), [Is].EqualTo({"Milano", "Roma", "122", "104", "226", "50", "50", "276", "30"}))
@@ -57,6 +63,8 @@ Public Class ControlloReparti
         Assert.That(Valore("SELECT LastId FROM MA_IDNumbers"), [Is].EqualTo(11))
         Assert.That(Valore("SELECT LastDocNo FROM MA_NonFiscalNumbers"), [Is].EqualTo(42))
         Assert.That(Valore("SELECT COUNT(*) FROM MA_JournalEntries"), [Is].EqualTo(1))
+        Assert.That(Valore("SELECT PostingDate FROM MA_JournalEntries"), [Is].EqualTo(Giorno))
+        Assert.That(Valore("SELECT DataRegistrazione FROM XX_RegistrazioneCorrispettiviIxbetix"), [Is].EqualTo(Giorno))
     End Sub
 
     <Test>
