@@ -1,7 +1,7 @@
 Public Class CambioPassword
     Inherits Prova
 
-    Private Shared Sub Compila(ByVal f As Form, ByVal Vecchia As String, ByVal Nuova As String, ByVal Ridigitata As String)
+    Friend Shared Sub Compila(ByVal f As Form, ByVal Vecchia As String, ByVal Nuova As String, ByVal Ridigitata As String)
         Ctl(Of TextBox)(f, "PasswordTextBox").Text = Vecchia
         Ctl(Of TextBox)(f, "TextBox1").Text = Nuova
         Ctl(Of TextBox)(f, "TextBox2").Text = Ridigitata

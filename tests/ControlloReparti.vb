@@ -33,8 +33,9 @@ Public Class ControlloReparti
                            Visti.Add(Grd.Cell(0, 1).Text & " " & Grd.CurrentColIndex & " " & Ctl(Of Label)(f, "LabelDataImportazione").Text)
                            ' Il giorno da registrare scelto con un clic sulla sua colonna.
                            Dim Cella = Grd3.GetCellDisplayRectangle(3, 0, False)
-                           Solleva(Grd3, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Cella.X + 5, Cella.Y + 5, 0))
-                           Solleva(Grd3, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, Cella.X + 5, Cella.Y + 5, 0))
+                           Dim Clic As New MouseEventArgs(MouseButtons.Left, 1, Cella.X + 5, Cella.Y + 5, 0)
+                           Solleva(Grd3, "OnMouseDown", Clic)
+                           Solleva(Grd3, "OnMouseUp", Clic)
                            Solleva(Grd3, "OnClick", EventArgs.Empty)
                            Visti.Add(Grd.CurrentColIndex & " " & Ctl(Of Label)(f, "LabelDataImportazione").Text)
                            Visti.Add(String.Join(" ", Enumerable.Range(1, 10).Select(Function(r) Grd.Cell(r, 3).Text)))

@@ -12,6 +12,14 @@ Public Class Utenti
         Return Ctl(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()
     End Function
 
+    ''' <summary>Un utente nuovo registrato con F9.</summary>
+    Private Shared Sub Aggiungi(ByVal f As Form, ByVal Codice As String, ByVal Nome As String)
+        Ctl(Of Button)(f, "CmdNuovo").PerformClick()
+        Ctl(Of TextBox)(f, "TextBox1").Text = Codice
+        Ctl(Of TextBox)(f, "TextBox2").Text = Nome
+        Tasto(f, Keys.F9)
+    End Sub
+
     Private Shared Sub Apri(ByVal f As Form, ByVal Codice As String)
         Dim Elenco = Ctl(Of ListView)(f, "ListView1")
         Elenco.SelectedItems.Clear()
@@ -26,10 +34,7 @@ Public Class Utenti
         Risposte.Enqueue("Yes")
         Azioni.Enqueue(Sub(f)
                            Passi.Add(String.Join(",", Codici(f)))
-                           Ctl(Of Button)(f, "CmdNuovo").PerformClick()
-                           Ctl(Of TextBox)(f, "TextBox1").Text = "ROSSI"
-                           Ctl(Of TextBox)(f, "TextBox2").Text = "Mario Rossi"
-                           Tasto(f, Keys.F9)
+                           Aggiungi(f, "ROSSI", "Mario Rossi")
                            Passi.Add(String.Join(",", Codici(f)) & " " & Valore("SELECT Nome FROM XX_Users WHERE Codice = 'ROSSI'"))
                            Apri(f, "ROSSI")
                            Passi.Add(Ctl(Of TextBox)(f, "TextBox2").Text)
@@ -73,10 +78,7 @@ Public Class Utenti
     Public Sub UnUtenteAggiuntoEntraConLaPasswordVuotaESeNeDaUna()
         Dim Mdi = ApriMdi()
         Azioni.Enqueue(Sub(f)
-                           Ctl(Of Button)(f, "CmdNuovo").PerformClick()
-                           Ctl(Of TextBox)(f, "TextBox1").Text = "ROSSI"
-                           Ctl(Of TextBox)(f, "TextBox2").Text = "Mario Rossi"
-                           Tasto(f, Keys.F9)
+                           Aggiungi(f, "ROSSI", "Mario Rossi")
                            Tasto(f, Keys.F10)
                        End Sub)
         Mdi.MnuUtenti.PerformClick()
@@ -85,12 +87,7 @@ Public Class Utenti
         NomeUtente = ""
         Mdi = ApriMdi("ROSSI", "")
         Assert.That(NomeUtente, [Is].EqualTo("ROSSI"))
-        Azioni.Enqueue(Sub(f)
-                           Ctl(Of TextBox)(f, "PasswordTextBox").Text = ""
-                           Ctl(Of TextBox)(f, "TextBox1").Text = "passwordrossi"
-                           Ctl(Of TextBox)(f, "TextBox2").Text = "passwordrossi"
-                           Ctl(Of Button)(f, "Ok").PerformClick()
-                       End Sub)
+        Azioni.Enqueue(Sub(f) CambioPassword.Compila(f, "", "passwordrossi", "passwordrossi"))
         Mdi.CambiaPasswordToolStripMenuItem.PerformClick()
         Assert.That(Valore("SELECT PassWord FROM XX_Users WHERE Codice = 'ROSSI'"), [Is].EqualTo(getMd5Hash("passwordrossi")))
     End Sub
