@@ -106,6 +106,10 @@ Partial Public Class Frm_ControlloReparti
 
             '=== LEGGI ULTIMA PRIMANOTA ID NUMBER
             '------------------------------------------------------------
+            ' Touching both counters first locks their rows until commit or rollback, so a posting
+            ' made at the same time waits here and cannot read the same numbers.
+            Db.Execute("Update MA_IDNumbers set LastId = LastId where CodeType = 3801095")
+            Db.Execute("Update MA_NonFiscalNumbers set LastDocNo = LastDocNo where CodeType = 3735558")
             Rs.Open("Select * from MA_IDNumbers where CodeType = 3801095", Db, 3, 1, 1)
             ' Read here, incremented before use and written back only at the end. Until commit the
             ' counter table still holds the old value.
@@ -189,8 +193,8 @@ Partial Public Class Frm_ControlloReparti
             '=== SCRITTURA DETTAGLIO DARE CASSA
             '------------------------------------------------------------
             r = 1
-            ' RsTmp stays open from here through the loop and the lines after it. Every journal
-            ' line of the entry is appended through it.
+            ' RsTmp stays open from here through the loop and the lines after it, up to the VAT
+            ' lines. Every journal line of the entry is appended through it.
             RsTmp.Open("Select * From MA_JournalEntriesGLDetail where JournalEntryId = 0", Db, 0, 3, -1)
             RsTmp.AddNew()
             RsTmp.Fields("JournalEntryId").Value = NumeroScrittura
@@ -442,7 +446,7 @@ Partial Public Class Frm_ControlloReparti
             ImportoRiga = ImportoRiga / 1.22
             ImportoRiga = Math.Round(ImportoRiga, 2)
 
-            tot = tot + (Val(Grd3.Cell(1, Grd3.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+            tot = tot + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
             ImponibileAliquota22 += ImportoRiga
 
             IvaAliquota22 = IvaAliquota22 + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
@@ -565,6 +569,7 @@ Partial Public Class Frm_ControlloReparti
                 Rs.Update()
                 Rs.Close()
             End If
+            RsTmp.Close()
 
             '=== SCRITTURE IVA ======================================================================
             '========================================================================================
@@ -816,7 +821,7 @@ Partial Public Class Frm_ControlloReparti
 
             '=== AGGIORNA ULTIMO ID PRIMANOTA
             '------------------------------------------------------------
-            Db.Execute("Update MA_JournalEntries Set LastSubId = " & IdUltimaRigaDett & " where JournalEntryId = " & NumeroScrittura)
+            Db.Execute("Update MA_JournalEntries Set LastSubId = " & r & " where JournalEntryId = " & NumeroScrittura)
             ' Written back only after every row exists. The Catch rolls these updates back with
             ' everything else, so a failed posting consumes no number.
             Db.Execute("Update MA_IDNumbers Set LastId = " & NumeroScrittura & " where CodeType = 3801095")
@@ -839,6 +844,10 @@ Partial Public Class Frm_ControlloReparti
             MsgBox("Operazione completata con successo", MsgBoxStyle.Information, "Creazione scrittura primanota")
         Catch ex As Exception
             ' Any failure after BeginTrans undoes every insert and counter update of this posting.
+            ' The recordsets still open are closed first.
+            If Rs.State = 1 Then Rs.Close()
+            If RsTmp IsNot Nothing AndAlso RsTmp.State = 1 Then RsTmp.Close()
+            If RsTmpDett IsNot Nothing AndAlso RsTmpDett.State = 1 Then RsTmpDett.Close()
             Db.RollbackTrans()   'ROLLBACK TRANSAZIONE
             MsgBox(ErrorToString())
         End Try

@@ -91,10 +91,11 @@ Order by IdNegozio, IdLinea"
         sSQL = "Select Sum(Importo) as Importo from ValroMex.dbo.tblSpeseAccessorie where Year(Data) = " & Lunedì.ToString("yyyy") & " and Month(Data) = " & Lunedì.ToString("MM") & " and Negozio = " & ComboBox1.SelectedIndex + 1 & " Group By IdLinea order by IdLinea"
         Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         AppEcxel.Cells(16, 1).Formula = "Spese accessorie"
+        ' The chosen store's charges go in its own column, IdNegozio + 1, as above.
         If Not Rs.EOF Then
-            AppEcxel.Cells(16, 6).Formula = Rs.Fields("Importo").Value
+            AppEcxel.Cells(16, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
             Rs.MoveNext()
-            If Not Rs.EOF Then AppEcxel.Cells(17, 6).Formula = Rs.Fields("Importo").Value
+            If Not Rs.EOF Then AppEcxel.Cells(17, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
         End If
         Rs.Close()
 

@@ -29,7 +29,7 @@ Public Class Frm_ConvertiAmazon
         ' The literal ends with a space so that the appended "Order By" clause stays a separate
         ' word.
         Query = "Select X.Item, X.Description, ISNULL(B.Amazon, '') as Amazon FROM MA_Items as X left Join XX_Items_Amazon as B on X.Item = B.Item " & _
-                "where Disabled = 0 and X.Item not in ('2000041%', '2000017%', '2000040%', 'GIFT%') and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
+                "where Disabled = 0 and X.Item not like '2000041%' and X.Item not like '2000017%' and X.Item not like '2000040%' and X.Item not like 'GIFT%' and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
 
 
         If RadioButton1.Checked = True Then
@@ -140,7 +140,7 @@ Public Class Frm_ConvertiAmazon
 
         Dim Query As String
         Query = "Select X.Item, X.Description, ISNULL(B.Amazon, '') as Amazon FROM MA_Items as X left Join XX_Items_Amazon as B on X.Item = B.Item " & _
-                "where Disabled = 0 and X.Item not in ('2000041%', '2000017%', '2000040%', 'GIFT%') and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
+                "where Disabled = 0 and X.Item not like '2000041%' and X.Item not like '2000017%' and X.Item not like '2000040%' and X.Item not like 'GIFT%' and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
 
         If TextBox1.Text <> "" Then
             ' The leading and trailing % match the text anywhere in the description.
@@ -191,7 +191,7 @@ Public Class Frm_ConvertiAmazon
         '-----> CREA LA QUERY    
         Dim Query As String
         Query = "Select X.Item, X.Description, ISNULL(B.Amazon, '') as Amazon FROM MA_Items as X left Join XX_Items_Amazon as B on X.Item = B.Item " & _
-                "where Disabled = 0 and X.Item not in ('2000041%', '2000017%', '2000040%', 'GIFT%') and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
+                "where Disabled = 0 and X.Item not like '2000041%' and X.Item not like '2000017%' and X.Item not like '2000040%' and X.Item not like 'GIFT%' and Left(X.Description, 3) <> '***' and CommodityCtg <> 'PEISG' "
 
 
         If RadioButton1.Checked = True Then

@@ -101,6 +101,8 @@ Public Class Frm_Corrispettivi
         ' held in Lunedì.
         If Modifica = True Then
             AggiornaDati()
+            ' A failed save leaves Modifica True: the edits stay on screen for another try.
+            If Modifica = True Then Exit Sub
         End If
         Dim GgSettimana As Byte = Weekday(Oggi, 2)
         Lunedì = DateAdd("d", -GgSettimana + 1, Oggi)
@@ -111,6 +113,8 @@ Public Class Frm_Corrispettivi
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If Modifica = True Then
             AggiornaDati()
+            ' A failed save leaves Modifica True: the edits stay on screen for another try.
+            If Modifica = True Then Exit Sub
         End If
         Lunedì = DateAdd("d", 7, Lunedì)
         CompilaGriglia()
@@ -119,6 +123,8 @@ Public Class Frm_Corrispettivi
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         If Modifica = True Then
             AggiornaDati()
+            ' A failed save leaves Modifica True: the edits stay on screen for another try.
+            If Modifica = True Then Exit Sub
         End If
         Lunedì = DateAdd("d", -7, Lunedì)
         CompilaGriglia()
@@ -127,6 +133,8 @@ Public Class Frm_Corrispettivi
     Private Sub CmdFine_Click(sender As Object, e As EventArgs) Handles CmdFine.Click
         If Modifica = True Then
             AggiornaDati()
+            ' A failed save leaves Modifica True: the edits stay on screen for another try.
+            If Modifica = True Then Exit Sub
         End If
         Me.Close()
     End Sub
@@ -136,6 +144,7 @@ Public Class Frm_Corrispettivi
             ' IdNegozio still holds the previous shop here, because only CompilaGriglia updates
             ' it, so the edits go to the shop they were made for.
             AggiornaDati()
+            If Modifica = True Then Exit Sub
         End If
         CompilaGriglia()
     End Sub
@@ -184,11 +193,12 @@ Public Class Frm_Corrispettivi
         ' The shop id comes from the list position, so shop ids must run from 1 in the order
         ' tblNegozi returns them.
         IdNegozio = ComboBox1.SelectedIndex + 1
-        Dim sqlCmd As String = "Select * from XX_IncassiNegozi where Negozio = " & IdNegozio & " and Data >= " & DataXSql(Lunedì.ToString("dd/MM/yyyy")) & " and " & "Data <= " & DataXSql(DateAdd("d", 6, Lunedì).ToString("dd/MM/yyyy"))
+        Dim sqlCmd As String = "Select * from XX_IncassiNegozi where Negozio = " & IdNegozio & " and Data >= " & DataXSql(Lunedì.ToString("dd/MM/yyyy")) & " and " & "Data <= " & DataXSql(DateAdd("d", 6, Lunedì).ToString("dd/MM/yyyy")) & " order by Data"
         Rec_Clienti.Open(sqlCmd, Db, 3, 1)
         For i = 1 To 7
             Grd.Cell(i, 0).Text = DateAdd("d", i - 1, Lunedì).ToString("dd/MM/yyyy")
-            If Not Rec_Clienti.EOF Then
+            ' A stored row fills only the row of its own date; a day with none shows zeros.
+            If Not Rec_Clienti.EOF AndAlso CDate(Rec_Clienti.Fields("Data").Value).Date = DateAdd("d", i - 1, Lunedì).Date Then
                 Grd.Cell(i, 1).Text = Rec_Clienti.Fields("TotIncasso").Value
                 Grd.Cell(i, 2).Text = Rec_Clienti.Fields("Contanti").Value
                 Grd.Cell(i, 3).Text = Rec_Clienti.Fields("Assegni").Value
@@ -228,6 +238,7 @@ Public Class Frm_Corrispettivi
             Label5.Text = "0,00"
             Label6.Text = "0,00"
         End If
+        Rec_Clienti.Close()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -241,6 +252,7 @@ Public Class Frm_Corrispettivi
         Else
             Label11.Text = "0,00"
         End If
+        Rec_Clienti.Close()
     End Sub
 
     Private Sub Frm_Corrispettivi_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing

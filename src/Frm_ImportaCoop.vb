@@ -45,7 +45,9 @@ Public Class Frm_ImportaCoop
         With List1
             Try
                 'inizio la transazione
-                Db.BeginTrans()
+                ' The order rows go to OrdiniCOOP through DbCreaWEB, so that is the connection
+                ' whose transaction holds them.
+                DbCreaWEB.BeginTrans()
 
                 For I = 0 To (.Items.Count - 1)
                     ' Selecting the item makes .Text return its file name.
@@ -83,7 +85,8 @@ Public Class Frm_ImportaCoop
 
 
                     Do
-                        If Rng.Cells(Riga, 3).Value <> "" Then
+                        ' The code is compared as text, as a numeric code cell holds a number.
+                        If Rng.Cells(Riga, 3).Value & "" <> "" Then
                             Codice = Rng.Cells(Riga, 3).Value
                             Rs1.Open("Select NuovoCodice From XX_ItemsCambioCodice where VecchioCodice = '" & Replace(Codice, "'", "''") & "'", Db, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly) 'serve a me
 
@@ -122,7 +125,9 @@ Public Class Frm_ImportaCoop
                 Next I
 
                 'faccio il commit
-                Db.CommitTrans()
+                DbCreaWEB.CommitTrans()
+                ' From here the rows are stored: a failed copy or delete has nothing to roll back.
+                Flag = True
 
 
                 'copio i files nella cartella importati
@@ -143,7 +148,7 @@ Public Class Frm_ImportaCoop
 
                 End With
             Catch myerror As Exception
-                Db.RollbackTrans()
+                If Not Flag Then DbCreaWEB.RollbackTrans()
                 MsgBox(ErrorToString)
             End Try
         End With

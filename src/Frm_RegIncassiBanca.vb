@@ -53,6 +53,9 @@ Public Class Frm_RegIncassiBanca
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim x As Integer
         Dim RSMod As New ADODB.Recordset
+        ' The loop reads the shown list, so the date list and this button wait until it ends.
+        ListView1.Enabled = False
+        Button1.Enabled = False
         Try
             ' All postings and nRifMAGO updates share one transaction; any failure rolls back
             ' every row posted in this run.
@@ -87,9 +90,14 @@ Public Class Frm_RegIncassiBanca
             Next
             Db.CommitTrans()
         Catch Err As Exception
+            If RSMod.State = 1 Then RSMod.Close()
             Db.RollbackTrans()
             MsgBox(ErrorToString())
+            ' Nothing was saved: the list is read again, so no row keeps a reference shown here.
+            ListView1_Click(ListView1, EventArgs.Empty)
         End Try
+        ListView1.Enabled = True
+        Button1.Enabled = True
 
     End Sub
 End Class

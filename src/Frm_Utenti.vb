@@ -105,7 +105,16 @@ Public Class Frm_Utenti
         'si copiano tutti i dati nel record
         Rs.Fields("Codice").Value = TextBox1.Text
         Rs.Fields("Nome").Value = TextBox2.Text
-        Rs.Update()
+        ' A save refused by the database rolls back and closes Rs, as the early exits above do.
+        Try
+            Rs.Update()
+        Catch ex As Exception
+            Rs.CancelUpdate()
+            Rs.Close()
+            Db.RollbackTrans()
+            MsgBox(ErrorToString)
+            Exit Sub
+        End Try
         Rs.Close()
         Db.CommitTrans()
 
@@ -174,6 +183,8 @@ Public Class Frm_Utenti
         Dim Sql As String
         ' An item must be selected. The code is taken from the list's second column.
         Sql = "Select * from XX_Users where Codice = '" & Replace(ListView1.SelectedItems(0).SubItems(1).Text, "'", "''") & "'"
+        ' Rinuncia reselects this item when the edit ends.
+        LIndex = ListView1.SelectedItems(0).Index
         Rs.Open(Sql, Db, 3, 1)
         If Not Rs.EOF Then Riempi_campi()
         Rs.Close()

@@ -5,8 +5,8 @@ Imports ADODB
 ''' </summary>
 Module ModVariabili
 
-    Declare Function OpenIcon Lib "user32" (ByVal hwnd As Long) As Long
-    Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Long) As Long
+    Declare Function OpenIcon Lib "user32" (ByVal hwnd As Integer) As Integer
+    Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
     Public Cliente(10) As String
     Public Assicurata(100) As Long
 
@@ -168,6 +168,10 @@ Module ModVariabili
         ' month from 4-5 and the two-digit year from 9-10. A shorter string throws.
         DtaReg = DtaReg.Replace(".", "/")
 
+        ' Touching both counters first locks their rows until the caller's transaction ends, so
+        ' a posting made at the same time waits here and cannot read the same numbers.
+        Db.Execute("Update MA_IDNumbers set LastId = LastId where CodeType = 3801095")
+        Db.Execute("Update MA_NonFiscalNumbers set LastDocNo = LastDocNo where CodeType = 3735558")
         RS.Open("Select * from MA_IDNumbers where CodeType = 3801095", Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, 1)
         JournalEntryId = RS!LastId
         RS.Close()

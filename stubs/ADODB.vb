@@ -60,6 +60,7 @@ Namespace ADODB
         adChar = 129
         adVarChar = 200
         adLongVarChar = 201
+        adWChar = 130
         adVarWChar = 202
         adLongVarWChar = 203
         adBinary = 128
@@ -283,6 +284,13 @@ Namespace ADODB
             If Not Aperto Then Throw New InvalidOperationException("Operazione non consentita se l'oggetto è chiuso")
             Aperto = False
         End Sub
+
+        ' 1 (adStateOpen) while open, 0 (adStateClosed) otherwise.
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(Aperto, 1, 0)
+            End Get
+        End Property
 
         Public ReadOnly Property EOF As Boolean
             Get

@@ -9,5 +9,5 @@ int64_t ShowCaret(int32_t hWnd) { (void)hWnd; return 1; }
 int64_t HideCaret(int32_t hWnd) { (void)hWnd; return 1; }
 void keybd_event(uint8_t bVk, uint8_t bScan, int32_t dwFlags, int32_t dwExtraInfo) { (void)bVk; (void)bScan; (void)dwFlags; (void)dwExtraInfo; }
 int32_t SendMessageA(void *hWnd, int32_t wMsg, int32_t wParam, int32_t lParam) { (void)hWnd; (void)wMsg; (void)wParam; (void)lParam; return 1; }
-int64_t OpenIcon(int64_t hWnd) { (void)hWnd; return 1; }
-int64_t SetForegroundWindow(int64_t hWnd) { (void)hWnd; return 1; }
+int32_t OpenIcon(int32_t hWnd) { (void)hWnd; return 1; }
+int32_t SetForegroundWindow(int32_t hWnd) { (void)hWnd; return 1; }

@@ -1,3 +1,5 @@
+Imports System.IO
+
 Public Class Avvio
     Inherits Prova
 
@@ -23,5 +25,14 @@ Public Class Avvio
         Assert.That(NomeUtente, [Is].EqualTo(""))
         Assert.That(Messaggi, Has.Some.Contains("Utente o password errati"))
         Assert.That(Mdi.IsDisposed OrElse Not Mdi.Visible, [Is].True)
+    End Sub
+
+    <Test>
+    Public Sub LIniLeggeEScriveSoloNellaSezioneChiesta()
+        File.WriteAllLines("Prova.ini", {"[DATABASE]", "Server = db1", "[PERCORSI]", "Server = altro", "PercorsoCoop = Coop"})
+        Assert.That(LeggiINI("Prova.ini", "DATABASE", "PercorsoCoop"), [Is].EqualTo(""))
+        scriviINI("Prova.ini", "PERCORSI", "Server", "nuovo")
+        Assert.That(LeggiINI("Prova.ini", "DATABASE", "Server"), [Is].EqualTo("db1"))
+        Assert.That(LeggiINI("Prova.ini", "PERCORSI", "Server"), [Is].EqualTo("nuovo"))
     End Sub
 End Class

@@ -50,7 +50,7 @@ Public Class ControlloReparti
         Assert.That(Visti, [Is].EqualTo({"11/03/2024 4 14/03/2024", "3 13/03/2024", "122,00 0,00 0,00 0,00 104,00 226,00 0,00 50,00 0,00 0,00", "5,00 12,20 293,20"}))
         Using Libro As New XLWorkbook(Directory.GetFiles(".", "Cartel*.xlsx").Single())
             Dim Riepilogo = Libro.Worksheet("Riepilogo mensile")
-            Assert.That({"B1", "C1", "B2", "B6", "B7", "B9", "B12", "B13", "C4"}.Select(Function(c) Riepilogo.Cell(c).Value.ToString()), [Is].EqualTo({"Milano", "Roma", "122", "104", "226", "50", "50", "276", "30"}))
+            Assert.That({"B1", "C1", "B2", "B6", "B7", "B9", "B12", "B13", "C4", "B16", "B17"}.Select(Function(c) Riepilogo.Cell(c).Value.ToString()), [Is].EqualTo({"Milano", "Roma", "122", "104", "226", "50", "50", "276", "30", "5", "12,2"}))
             Assert.That(Libro.Worksheet("Milano").Cell(2, 14).Value.ToString(), [Is].EqualTo("122"))
         End Using
         Assert.That(Messaggi.Skip(3), [Is].EqualTo({"Operazione completata con successo", "I corrispettivi di questa giornata sono già stati registrati"}))

@@ -7,7 +7,7 @@ Public Class ConvertiAmazon
 
     <Test>
     Public Sub ElencaRegistraFiltraEdEsportaICodici()
-        Esegui("INSERT INTO MA_Items (Item, Description, Disabled) VALUES ('A001', 'Agenda blu', 0), ('B002', 'Borsa rossa', 0), ('C003', 'Calendario', 1)")
+        Esegui("INSERT INTO MA_Items (Item, Description, Disabled) VALUES ('A001', 'Agenda blu', 0), ('B002', 'Borsa rossa', 0), ('C003', 'Calendario', 1), ('GIFT01', 'Buono regalo', 0)")
         Esegui("INSERT INTO XX_Items_Amazon VALUES ('B002', 'AMZ-B')")
         Dim Mdi = ApriMdi()
         Dim Elenco As New List(Of String)

@@ -50,27 +50,33 @@ Public Class Corrispettivi
     Public Sub UnImportoNonNumericoAnnullaLaSettimana()
         Esegui("INSERT INTO XX_IncassiNegozi (Negozio, Data, TotIncasso, Contanti) VALUES (1, ?, 300, 300)", Lunedì)
         Dim Mdi = ApriMdi()
+        Dim Rimasti As String = ""
         Azioni.Enqueue(Sub(f)
                            Dim Grd = Ctl(Of MstGrid)(f, "Grd")
                            Digita(Grd, 1, 1, "400")
                            Digita(Grd, 2, 4, "dieci")
                            Ctl(Of Button)(f, "Button2").PerformClick()
+                           ' Il salvataggio fallito lascia la settimana e quanto digitato.
+                           Rimasti = Grd.Cell(1, 0).Text & " " & Grd.Cell(1, 1).Text & " " & Grd.Cell(2, 4).Text
                            f.Close()
                        End Sub)
         Mdi.IncassoCorrispettiviToolStripMenuItem.PerformClick()
 
         Assert.That(Messaggi.Count, [Is].EqualTo(3))
+        Assert.That(Rimasti, [Is].EqualTo(Lunedì.ToString("dd/MM/yyyy") & " 400 dieci"))
         Assert.That(Righe("SELECT TotIncasso FROM XX_IncassiNegozi").Select(Function(r) r(0)), [Is].EqualTo({300}))
     End Sub
 
     <Test>
-    Public Sub UnUtenteDelNegozioVedeSoloIlSuo()
+    Public Sub UnUtenteDelNegozioVedeSoloIlSuoOgniImportoAlSuoGiorno()
         Esegui("INSERT INTO XX_Users (Codice, Nome, PassWord, TipoUtente, CodContabilità) VALUES ('ROMA', 'Cassa Roma', ?, 3, 'Roma')", getMd5Hash("romaroma"))
-        Esegui("INSERT INTO XX_IncassiNegozi (Negozio, Data, TotIncasso) VALUES (1, ?, 300), (2, ?, 700)", Lunedì, Lunedì)
+        ' Roma ha solo il mercoledì: lunedì e martedì restano a zero.
+        Esegui("INSERT INTO XX_IncassiNegozi (Negozio, Data, TotIncasso) VALUES (1, ?, 300), (2, ?, 700)", Lunedì, Lunedì.AddDays(2))
         Dim Mdi = ApriMdi("ROMA", "romaroma")
         Azioni.Enqueue(Sub(f)
                            Assert.That(Ctl(Of ComboBox)(f, "ComboBox1").Enabled, [Is].False)
-                           Assert.That(Ctl(Of MstGrid)(f, "Grd").Cell(1, 1).Text, [Is].EqualTo("700"))
+                           Dim Grd = Ctl(Of MstGrid)(f, "Grd")
+                           Assert.That({1, 2, 3}.Select(Function(r) Grd.Cell(r, 1).Text), [Is].EqualTo({"0,00", "0,00", "700"}))
                            f.Close()
                        End Sub)
         Mdi.IncassoCorrispettiviToolStripMenuItem.PerformClick()

@@ -69,4 +69,50 @@ Public Class EsportaOrdini
         Assert.That(Valore("SELECT LastId FROM MA_IDNumbers"), [Is].EqualTo(500))
         Assert.That(Valore("SELECT COUNT(*) FROM CreaWEB.OrdiniWEB WHERE Esportato = 1"), [Is].EqualTo(0))
     End Sub
+
+    <Test>
+    Public Sub UnaDestinazioneSenzaTelefonoPrendeIlCellulareDelSuoCliente()
+        Esegui("UPDATE CreaWEB.OrdiniWEB SET CellulareDest = '', NumeroCellulare = IF(IdOrdine = 1001, '3471111111', '3289999999')")
+        Dim Mdi = ApriMdi()
+        Risposte.Enqueue("Yes") : Risposte.Enqueue("0") : Risposte.Enqueue("20/03/2024")
+        Mdi.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.PerformClick()
+
+        Assert.That(Righe("SELECT Branch, Telephone1, Telex FROM MA_CustSuppBranches").Select(Function(r) String.Join(" ", r)), [Is].EqualTo({"D01 347 1111111"}))
+    End Sub
+
+    <Test>
+    Public Sub UnErroreAnnullaEntrambiIDatabaseEIlGiroDopoRiesce()
+        ' La borsa senza dati di peso: il suo peso nullo ferma il secondo ordine.
+        Esegui("DELETE FROM MA_ItemsGoodsData WHERE Item = 'B002'")
+        Dim Mdi = ApriMdi()
+        Risposte.Enqueue("Yes") : Risposte.Enqueue("0") : Risposte.Enqueue("20/03/2024")
+        Mdi.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.PerformClick()
+        Assert.That(Messaggi.Last(), [Is].Not.EqualTo("Fine elaborazione"))
+        Assert.That(Valore("SELECT COUNT(*) FROM MA_SaleDoc"), [Is].EqualTo(0))
+        Assert.That(Valore("SELECT COUNT(*) FROM CreaWEB.OrdiniWEB WHERE Esportato = 1"), [Is].EqualTo(0))
+
+        Esegui("INSERT INTO MA_ItemsGoodsData VALUES ('B002', 1, 1.25)")
+        Risposte.Enqueue("Yes") : Risposte.Enqueue("0") : Risposte.Enqueue("20/03/2024")
+        Mdi.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.PerformClick()
+        Assert.That(Messaggi.Last(), [Is].EqualTo("Fine elaborazione"))
+        Assert.That(Valore("SELECT COUNT(*) FROM MA_SaleDoc"), [Is].EqualTo(2))
+    End Sub
+
+    <Test>
+    Public Sub SenzaTempTxtNonRestanoDocumentiSenzaOrdiniSegnati()
+        ' Una cartella con il nome del file: Temp.txt non si apre in scrittura.
+        File.Delete("Temp.txt")
+        Directory.CreateDirectory("Temp.txt")
+        Try
+            Dim Mdi = ApriMdi()
+            Risposte.Enqueue("Yes") : Risposte.Enqueue("0") : Risposte.Enqueue("20/03/2024")
+            Mdi.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.PerformClick()
+        Finally
+            Directory.Delete("Temp.txt")
+        End Try
+
+        Assert.That(Messaggi.Last(), [Does].StartWith("Impossibile accedere"))
+        Assert.That(Valore("SELECT COUNT(*) FROM MA_SaleDoc"), [Is].EqualTo(0))
+        Assert.That(Valore("SELECT COUNT(*) FROM CreaWEB.OrdiniWEB WHERE Esportato = 1"), [Is].EqualTo(0))
+    End Sub
 End Class

@@ -35,18 +35,34 @@ Public Class IncassiPOS
     End Sub
 
     <Test>
-    Public Sub UnErroreAnnullaTuttaLaRegistrazione()
-        ' Nessun contatore dei documenti per l'anno: GeneraPrimanota fallisce e nulla resta scritto.
+    Public Sub UnErroreAnnullaTuttaLaRegistrazioneENonLasciaRiferimentiInElenco()
+        ' Nessun contatore dei documenti per il 2025: la seconda riga fallisce, la prima torna
+        ' senza riferimento (nulla è stato salvato) e si registra da sola al secondo tentativo.
         Esegui("INSERT INTO MA_IDNumbers VALUES (3801095, 10)")
-        Db.BeginTrans()
-        Try
-            GeneraPrimanota("INCPOS", "14/03/2024", 10, "18010001", "18020002")
-            Db.CommitTrans()
-            Assert.Fail("GeneraPrimanota doveva fallire")
-        Catch ex As Exception When Not TypeOf ex Is AssertionException
-            Db.RollbackTrans()
-        End Try
-        Assert.That(Valore("SELECT COUNT(*) FROM MA_JournalEntries"), [Is].EqualTo(0))
-        Assert.That(Valore("SELECT LastId FROM MA_IDNumbers"), [Is].EqualTo(10))
+        Esegui("INSERT INTO MA_NonFiscalNumbers VALUES (3735558, 2024, 41)")
+        For Each Giorno In {"2024-03-14", "2025-03-14"}
+            Esegui("INSERT INTO XX_IncassiPOS (DataImportazione, DataRegistrazione, Avere, Causale, nRifMAGO, ContoDare, ContoAvere) VALUES ('2024-03-15 09:30:00', ?, 10, 'INCPOS', '', '18010001', '18020002')", Giorno)
+        Next
+        Dim DopoErrore As New List(Of String)
+        Dim Mdi = ApriMdi()
+        Azioni.Enqueue(Sub(f)
+                           Dim Date1 = Ctl(Of ListView)(f, "ListView1")
+                           Date1.Items(0).Selected = True
+                           Solleva(Date1, "OnClick", EventArgs.Empty)
+                           Dim Righe2 = Ctl(Of ListView)(f, "ListView2")
+                           Ctl(Of Button)(f, "Button8").PerformClick()
+                           Ctl(Of Button)(f, "Button1").PerformClick()
+                           DopoErrore.AddRange(Righe2.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(7).Text))
+                           Righe2.Items(0).Checked = True
+                           Ctl(Of Button)(f, "Button1").PerformClick()
+                           Ctl(Of Button)(f, "CmdFine").PerformClick()
+                       End Sub)
+        Mdi.RegistrazioneInMAGODegliIncassiPOSToolStripMenuItem.PerformClick()
+
+        Assert.That(DopoErrore, [Is].EqualTo({"", ""}))
+        Assert.That(Righe("SELECT DATE_FORMAT(DataRegistrazione, '%Y'), nRifMAGO FROM XX_IncassiPOS ORDER BY DataRegistrazione").Select(Function(r) String.Join(" ", r)),
+                    [Is].EqualTo({"2024 24-00042", "2025 "}))
+        Assert.That(Valore("SELECT COUNT(*) FROM MA_JournalEntries"), [Is].EqualTo(1))
+        Assert.That(Valore("SELECT LastId FROM MA_IDNumbers"), [Is].EqualTo(11))
     End Sub
 End Class

@@ -91,4 +91,20 @@ Public Class Utenti
         Mdi.CambiaPasswordToolStripMenuItem.PerformClick()
         Assert.That(Valore("SELECT PassWord FROM XX_Users WHERE Codice = 'ROSSI'"), [Is].EqualTo(getMd5Hash("passwordrossi")))
     End Sub
+
+    <Test>
+    Public Sub UnSalvataggioRifiutatoDalDatabaseNonBloccaIlSuccessivo()
+        ' Il database rifiuta VERDI, come quando un altro utente registra lo stesso codice.
+        Process.Start(New ProcessStartInfo("mariadb", "--no-defaults -S " & If(Environment.GetEnvironmentVariable("DALVOTOR_DB"), "/tmp/dalvotor-db") & "/mariadb.sock -u root --delimiter=// DalvoTor -e ""CREATE TRIGGER NoVerdi BEFORE INSERT ON XX_Users FOR EACH ROW BEGIN IF NEW.Codice = 'VERDI' THEN SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'codice rifiutato'; END IF; END""") With {.UseShellExecute = False}).WaitForExit()
+        Dim Mdi = ApriMdi()
+        Azioni.Enqueue(Sub(f)
+                           Aggiungi(f, "VERDI", "Luigi Verdi")
+                           Aggiungi(f, "NERI", "Anna Neri")
+                           Tasto(f, Keys.F10)
+                       End Sub)
+        Mdi.MnuUtenti.PerformClick()
+
+        Assert.That(Messaggi.Last(), [Does].EndWith("codice rifiutato"))
+        Assert.That(Righe("SELECT Codice FROM XX_Users ORDER BY Codice").Select(Function(r) r(0)), [Is].EqualTo({"ADMIN", "NERI"}))
+    End Sub
 End Class
