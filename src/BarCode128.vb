@@ -314,6 +314,9 @@ Module BarCode128
                 Case "~"
                     GenerateBINARY &= "10001011110"
                     intTypeChar = 94
+                Case Else
+                    ' No pattern: the character is left out of the bars and of the checksum.
+                    Continue For
             End Select
             ' Positions are 1-based, so the first character is weighted by 1, the second by 2, and
             ' so on.
@@ -597,6 +600,8 @@ Module BarCode128
         PenBianche.Width = Spessore
         ' The lines run from y = 1 to y = 100.
         Y += 100
+        ' One Graphics for all the modules, released after the last one.
+        Dim Grafica As Graphics = picBarcode.CreateGraphics
         For Each Character As String In Input
             ' X is increased before drawing, so the first module is centred at Spessore and not at
             ' 0. This keeps the left half of the first line inside the control.
@@ -604,13 +609,17 @@ Module BarCode128
             ' Character is a one-character string, and comparing it with the number 1 converts it,
             ' so "1" draws black and anything else draws white.
             If Character = 1 Then
-                picBarcode.CreateGraphics.DrawLine(PenNere, X, 1, X, Y)
+                Grafica.DrawLine(PenNere, X, 1, X, Y)
             Else
                 ' White modules are drawn explicitly so the gaps stay white over any background or
                 ' earlier drawing.
-                picBarcode.CreateGraphics.DrawLine(PenBianche, X, 1, X, Y)
+                Grafica.DrawLine(PenBianche, X, 1, X, Y)
             End If
         Next
+        Grafica.Dispose()
+        bm.Dispose()
+        PenNere.Dispose()
+        PenBianche.Dispose()
     End Sub
 
     ''' <summary>
@@ -647,6 +656,8 @@ Module BarCode128
                 gfx.DrawLine(New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(PenBianche.Color.ToArgb()), PenBianche.Width), XX, Y, XX, Y + H)
             End If
         Next
+        PenNere.Dispose()
+        PenBianche.Dispose()
     End Sub
 
 End Module

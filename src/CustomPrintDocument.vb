@@ -25,7 +25,9 @@ Public Class CustomPrintDocument
     Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         MyBase.OnPrintPage(e)
         ' print a string at 100,100 of font Arial size 24
-        e.Graphics.DrawString("this is a test", New Font("Arial", 24), Brushes.Black, 100, 100)
+        Using Carattere As New Font("Arial", 24)
+            e.Graphics.DrawString("this is a test", Carattere, Brushes.Black, 100, 100)
+        End Using
         ' False ends the print job after this page; True would make OnPrintPage run again for
         ' another page.
         e.HasMorePages = False

@@ -10,9 +10,10 @@ Module DBase
         conDB = "server=" & ServerXXX & ";driver=" & DriverXXX & ";uid=" & UserXXX & ";pwd=" & DECRIPTA(PasswordXXX) & ";DATABASE=" & DataBaseXXX
         conDataTable = "server=" & ServerXXX & ";uid=" & UserXXX & ";pwd=" & DECRIPTA(PasswordXXX) & ";DATABASE=" & DataBaseXXX
         ' Closing first lets this routine be called again. The error raised when Db is not open is
-        ' ignored.
+        ' ignored; both connections are opened together, so DbCreaWEB is open whenever Db is.
         Try
             Db.Close()
+            DbCreaWEB.Close()
         Catch ex As Exception
         End Try
         Try
@@ -190,7 +191,7 @@ Module DBase
                 Select Case rs.Fields(i).Type
                     Case DataTypeEnum.adSmallInt, DataTypeEnum.adInteger, DataTypeEnum.adDouble, DataTypeEnum.adCurrency, DataTypeEnum.adBoolean, DataTypeEnum.adDecimal, DataTypeEnum.adTinyInt, DataTypeEnum.adBigInt, DataTypeEnum.adBinary, DataTypeEnum.adNumeric
                         app.cells(FoglioCorr, i + 1).Formula = rs.Fields(i).Value
-                    Case DataTypeEnum.adChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adVarWChar
+                    Case DataTypeEnum.adChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adWChar, DataTypeEnum.adVarWChar
                         ' The leading apostrophe makes Excel keep the value as text, so codes with
                         ' leading zeros stay as typed.
                         app.cells(FoglioCorr, i + 1).Formula = "'" & Trim(rs.Fields(i).Value & "")
@@ -247,7 +248,7 @@ Module DBase
                 Select Case RSElenco.Fields(i).Type
                     Case DataTypeEnum.adSmallInt, DataTypeEnum.adInteger, DataTypeEnum.adDouble, DataTypeEnum.adCurrency, DataTypeEnum.adBoolean, DataTypeEnum.adDecimal, DataTypeEnum.adTinyInt, DataTypeEnum.adBigInt, DataTypeEnum.adBinary, DataTypeEnum.adNumeric
                         app.cells(FoglioCorr, i + 1).Formula = RSElenco.Fields(i).Value
-                    Case DataTypeEnum.adChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adVarWChar
+                    Case DataTypeEnum.adChar, DataTypeEnum.adVarChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adWChar, DataTypeEnum.adVarWChar
                         app.cells(FoglioCorr, i + 1).Formula = "'" & Trim(RSElenco.Fields(i).Value & "")
                     Case DataTypeEnum.adDate, DataTypeEnum.adDBTimeStamp
                         If IsDBNull(RSElenco.Fields(i).Value) = False Then app.cells(FoglioCorr, i + 1).Formula = RSElenco.Fields(i).Value
@@ -294,29 +295,33 @@ Module DBase
             MsgBox("Impossibile accedere a """ & NomeFile & """", MsgBoxStyle.Critical, "Errore")
             Exit Sub
         End Try
-        RSElenco.MoveFirst()
-        T.Value = 0
-        While Not RSElenco.EOF
-            T.Value = T.Value + 1
-            FoglioCorr = FoglioCorr + 1 ' incremento il numero della cella per ogni iterazione che mi sposta per ogni riga
-            Stringa = ""
-            ' FoglioCorr starts at 0 and becomes 1 on the first record, so the header line is
-            ' written once, just before the first data line.
-            If FoglioCorr = 1 Then
+        ' The file is closed even when a row fails, so file number 1 is free for the next export.
+        Try
+            RSElenco.MoveFirst()
+            T.Value = 0
+            While Not RSElenco.EOF
+                T.Value = T.Value + 1
+                FoglioCorr = FoglioCorr + 1 ' incremento il numero della cella per ogni iterazione che mi sposta per ogni riga
+                Stringa = ""
+                ' FoglioCorr starts at 0 and becomes 1 on the first record, so the header line is
+                ' written once, just before the first data line.
+                If FoglioCorr = 1 Then
+                    For Rigo = 0 To RSElenco.Fields.Count - 1
+                        Stringa &= RSElenco.Fields(Rigo).Name & ";"
+                    Next
+                    PrintLine(FFile, Stringa)
+                    Stringa = ""
+                End If
                 For Rigo = 0 To RSElenco.Fields.Count - 1
-                    Stringa &= RSElenco.Fields(Rigo).Name & ";"
+                    Stringa &= RSElenco.Fields(Rigo).Value & ";"
                 Next
                 PrintLine(FFile, Stringa)
-                Stringa = ""
-            End If
-            For Rigo = 0 To RSElenco.Fields.Count - 1
-                Stringa &= RSElenco.Fields(Rigo).Value & ";"
-            Next
-            PrintLine(FFile, Stringa)
-            RSElenco.MoveNext()
-            Application.DoEvents()
-        End While
-        FileClose(FFile)
+                RSElenco.MoveNext()
+                Application.DoEvents()
+            End While
+        Finally
+            FileClose(FFile)
+        End Try
         RSElenco.Close()
         Cursor.Current = Cursors.Default
     End Sub
@@ -499,7 +504,7 @@ Err_Lista:
                     Column.Type = vbBoolean
                 Case 2, 3, 4, 5, 6, 17, 131
                     Column.Type = 2
-                Case 7, 133
+                Case 7, 133, 135
                     Column.Type = vbDate
             End Select
             Column.Name = RSElenco.Fields(i).Name
@@ -529,7 +534,7 @@ Err_Lista:
                     ' Shorter ones go through the guarded assignment.
                     If Len(RSElenco.Fields(j).Value) <= 255 Then
                         ' If this assignment fails, bb cancels the pending new row and execution
-                        ' resumes at the statement after the failed one.
+                        ' resumes at RigaAnnullata, with the next source record.
                         On Error GoTo bb
                         Rs.Fields(j).Value = RSElenco.Fields(j).Value
                         On Error GoTo 0
@@ -540,6 +545,7 @@ Err_Lista:
             Next
 
             Rs.Update()
+RigaAnnullata:
             RSElenco.MoveNext()
         End While
         RSElenco.Close()
@@ -555,7 +561,7 @@ cc:
         Exit Sub
 bb:
         Rs.CancelUpdate()
-        Resume Next
+        Resume RigaAnnullata
     End Sub
     Public Sub esporta_Query_xls_ado(ByVal query As String, ByVal NomeFileExcel As String)
         Dim i, j, RigoExcel As Integer
@@ -592,7 +598,7 @@ bb:
                     Column.Type = vbBoolean
                 Case 2, 3, 4, 5, 6, 17, 131
                     Column.Type = 2
-                Case 7, 133
+                Case 7, 133, 135
                     Column.Type = vbDate
             End Select
             Column.Name = RSElenco.Fields(i).Name
@@ -627,6 +633,7 @@ bb:
             Next
 
             Rs.Update()
+RigaAnnullata:
             RSElenco.MoveNext()
         End While
         RSElenco.Close()
@@ -642,7 +649,7 @@ cc:
         Exit Sub
 bb:
         Rs.CancelUpdate()
-        Resume Next
+        Resume RigaAnnullata
     End Sub
     ''' <summary>
     ''' Same as esporta_Query_xls_ado_ProgBar without the progress bar, reading through XX instead
@@ -682,7 +689,7 @@ bb:
                     Column.Type = vbBoolean
                 Case 2, 3, 4, 5, 6, 17, 131
                     Column.Type = 2
-                Case 7, 133
+                Case 7, 133, 135
                     Column.Type = vbDate
             End Select
             Column.Name = RSElenco.Fields(i).Name
@@ -712,6 +719,7 @@ bb:
             Next
 
             Rs.Update()
+RigaAnnullata:
             RSElenco.MoveNext()
         End While
         RSElenco.Close()
@@ -727,7 +735,7 @@ cc:
         Exit Sub
 bb:
         Rs.CancelUpdate()
-        Resume Next
+        Resume RigaAnnullata
     End Sub
     Public Sub Esporta_Query_Excel(ByVal Query As String, ByVal NomeFileExcel As String, ByVal NomeFoglio As String, ByVal CancellaFile As Boolean, ByVal N As Long, ByRef T As Label)
         ' la variabile n rappresenta il rsconttaore pe le barre e percio repsenta il numero di elementi della query
@@ -771,7 +779,7 @@ bb:
                     Column.Type = vbBoolean
                 Case 2, 3, 4, 5, 6, 17, 131
                     Column.Type = 2
-                Case 7, 133
+                Case 7, 133, 135
                     Column.Type = vbDate
             End Select
             Column.Name = RSElenco.Fields(i).Name
@@ -809,6 +817,7 @@ bb:
             Next
 
             Rs.Update()
+RigaAnnullata:
             RSElenco.MoveNext()
         End While
         RSElenco.Close()
@@ -824,7 +833,7 @@ cc:
         Exit Sub
 bb:
         Rs.CancelUpdate()
-        Resume Next
+        Resume RigaAnnullata
     End Sub
     ''' <summary>
     ''' Uses SqlClient with conDataTable, so Connettidb must have run first. Fill opens and closes
@@ -886,9 +895,13 @@ bb:
         Dim NomeFile As String = "C:\CAT\datatable.xlsx"
         ' The existing file is deleted first, so SaveAs does not stop on an overwrite prompt.
         If System.IO.File.Exists(NomeFile) Then System.IO.File.Delete(NomeFile)
-        xls.SaveAs(NomeFile)
-        xls.Close()
-        xcl.Quit()
+        ' Excel is closed and quit even when SaveAs fails, so no hidden Excel is left running.
+        Try
+            xls.SaveAs(NomeFile)
+        Finally
+            xls.Close()
+            xcl.Quit()
+        End Try
     End Sub
     ''' <summary>
     ''' La password dell'ini passa com'è: qui non c'è il decodificatore del programma, e l'ini del

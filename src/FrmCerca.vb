@@ -32,7 +32,9 @@ Public Class FrmCerca
             Select Case tipoDatoGriglia(ComboCampo.SelectedIndex)
                 Case 0
                     If IsNumeric(TextBox1.Text) Then
-                        cerca_parametriQuery = campoS & ComboTipo.Text & TextBox1.Text
+                        ' The number goes into the SQL text with a decimal point, whatever the
+                        ' locale's separator.
+                        cerca_parametriQuery = campoS & ComboTipo.Text & Str(CDbl(TextBox1.Text))
                         cerca_NparametriQuery1 += 1
                     End If
                 Case 1
@@ -55,7 +57,9 @@ Public Class FrmCerca
                 Case 2
                     Dim date_stringa As String = ""
                     If IsDate(TextBox1.Text) Then
-                        ' dd/mm/yyyy
+                        ' dd/mm/yyyy: any date the locale reads, such as 1/2/2026, is first
+                        ' written out in full, so the characters below sit where they are read.
+                        TextBox1.Text = Format(CDate(TextBox1.Text), "dd/MM/yyyy")
                         Select Case TipoDataBase
                             Case "mysql"
                                 date_stringa = date_stringa & TextBox1.Text(6)
@@ -130,8 +134,10 @@ Public Class FrmCerca
         Dim R As New Pen(Color.Gray, 1)
         Dim DG As New Pen(Color.White, 1)
 
-        Me.CreateGraphics.DrawLine(R, 0, 193, 10000, 193)
-        Me.CreateGraphics.DrawLine(DG, 0, 194, 10000, 194)
+        e.Graphics.DrawLine(R, 0, 193, 10000, 193)
+        e.Graphics.DrawLine(DG, 0, 194, 10000, 194)
+        R.Dispose()
+        DG.Dispose()
 
     End Sub
 

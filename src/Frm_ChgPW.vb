@@ -2,8 +2,10 @@ Partial Public Class Frm_ChgPW
     Private Sub Frm_ChgPW_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim pn As Pen = New Pen(Color.Gray, 1)
         Dim pn1 As Pen = New Pen(Color.White, 1)
-        Me.CreateGraphics().DrawLine(pn, 5, 110, Me.Width - 20, 110)
-        Me.CreateGraphics().DrawLine(pn1, 5, 111, Me.Width - 20, 111)
+        e.Graphics.DrawLine(pn, 5, 110, Me.Width - 20, 110)
+        e.Graphics.DrawLine(pn1, 5, 111, Me.Width - 20, 111)
+        pn.Dispose()
+        pn1.Dispose()
     End Sub
 
     Private Sub MixedControls_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _

@@ -2,7 +2,9 @@ Option Explicit On
 
 Module Mod_Cerca
     Public Sub caricaGriglia(ByRef grd As ComboBox, tabella As String, NCampi As Integer, campi As String(), descrizioneCampi As String())
-        Dim cs As Boolean = LeggiINI(fileini, "OPZIONI", "CercaSvuotaCampi")
+        ' A missing key or an unreadable file gives an empty text, which counts as False.
+        Dim Opzione As String = LeggiINI(fileini, "OPZIONI", "CercaSvuotaCampi")
+        Dim cs As Boolean = Opzione <> "" AndAlso CBool(Opzione)
         grd.Tag = tabella
         Dim Sql As String = "select "
         Dim i As Integer, TotaleCampi As Integer

@@ -43,6 +43,8 @@ Module Mod_INI
                 Do Until EOF(canale_i)
                     ' legge il primo campo della sezione e lo compara con il campo richiesto
                     riga(0) = LineInput(canale_i)
+                    ' The next section header ends the requested section.
+                    If Left(Trim(riga(0)), 1) = "[" Then Exit Do
                     riga = Split(riga(0), "=")
                     If LCase(Trim(riga(0))) = campo Then
                         ' primo campo del tracciato trovato, popola l'array
@@ -82,74 +84,76 @@ Module Mod_INI
             Return esito
         End Try
 
-        FileOpen(canale_o, FileName & ".tmp", OpenMode.Output)
+        ' Both files are closed whatever fails in between, so numbers 1 and 2 stay free.
+        Try
+            FileOpen(canale_o, FileName & ".tmp", OpenMode.Output)
 
-        ' dimensiona l'array: 1 elemento per la chiave e 1 per il campo
-        ReDim riga(2)
-        ok = False
+            ' dimensiona l'array: 1 elemento per la chiave e 1 per il campo
+            ReDim riga(2)
+            ok = False
 
-        ' mette tra parentesi quadre e maiuscole la sezione
-        sezione = "[" & UCase(sezione) & "]"
-        ' mette in minuscolo il nome del campo
-        campo = LCase(campo)
+            ' mette tra parentesi quadre e maiuscole la sezione
+            sezione = "[" & UCase(sezione) & "]"
+            ' mette in minuscolo il nome del campo
+            campo = LCase(campo)
 
-        ' cicla fino a che non trova la sezione richiesta
-        Do Until EOF(canale_i)
-            ' legge una linea
-            riga_ch = LineInput(canale_i)
-            'se la riga e` vuota la scrive senza leggerla
-            If Not Trim(riga_ch) = "" Then
+            ' cicla fino a che non trova la sezione richiesta
+            Do Until EOF(canale_i)
+                ' legge una linea
+                riga_ch = LineInput(canale_i)
+                'se la riga e` vuota la scrive senza leggerla
+                If Not Trim(riga_ch) = "" Then
 
-                ' The first character classifies the line: "[" is a section header and ";" a
-                ' comment, and both are copied unchanged.
-                Select Case riga_ch.Chars(0)
+                    ' The first character classifies the line: "[" is a section header and ";" a
+                    ' comment, and both are copied unchanged.
+                    Select Case riga_ch.Chars(0)
 
 
-                    ' The header is compared untrimmed against the upper-cased "[NAME]", so it
-                    ' must be written in upper case in the file.
-                    Case "["
-                        'carica la riga se ha trovato la sezione corretta, inizia a leggere dentro
-                        If riga_ch = sezione Then
-                            ok = True
-                        End If
-                        PrintLine(canale_o, riga_ch)
-                    Case ";"
-                        PrintLine(canale_o, riga_ch)
-                    Case Else
-
-                        riga = Split(riga_ch, "=")
-
-                        ' The matched line is rewritten as "key = value" with the key in lower
-                        ' case, dropping its original spacing and case.
-                        If Trim(LCase(riga(0))) = campo Then
-                            ' primo campo del tracciato trovato, popola l'array
-                            PrintLine(canale_o, campo & " = " & valore)
-                        Else
+                        ' The header is compared untrimmed against the upper-cased "[NAME]", so it
+                        ' must be written in upper case in the file.
+                        Case "["
+                            'carica la riga se ha trovato la sezione corretta, inizia a leggere dentro
+                            ' Any other header ends it, so only the key inside the section changes.
+                            ok = (riga_ch = sezione)
                             PrintLine(canale_o, riga_ch)
-                        End If
+                        Case ";"
+                            PrintLine(canale_o, riga_ch)
+                        Case Else
 
-                End Select
+                            riga = Split(riga_ch, "=")
 
-            Else
-                ' Blank or whitespace-only lines are kept as empty lines.
-                PrintLine(canale_o, "")
-            End If
+                            ' The matched line is rewritten as "key = value" with the key in lower
+                            ' case, dropping its original spacing and case.
+                            If ok And Trim(LCase(riga(0))) = campo Then
+                                ' primo campo del tracciato trovato, popola l'array
+                                PrintLine(canale_o, campo & " = " & valore)
+                            Else
+                                PrintLine(canale_o, riga_ch)
+                            End If
+
+                    End Select
+
+                Else
+                    ' Blank or whitespace-only lines are kept as empty lines.
+                    PrintLine(canale_o, "")
+                End If
 
 
-        Loop
-        FileClose(canale_i)
-        FileClose(canale_o)
+            Loop
+            FileClose(canale_i)
+            FileClose(canale_o)
 
-        ' The original is overwritten only after the whole .tmp copy has been written.
-        FileOpen(canale_i, FileName & ".tmp", OpenMode.Input)
-        FileOpen(canale_o, FileName, OpenMode.Output)
-        While Not EOF(canale_i)
-            PrintLine(canale_o, LineInput(canale_i))
-        End While
+            ' The original is overwritten only after the whole .tmp copy has been written.
+            FileOpen(canale_i, FileName & ".tmp", OpenMode.Input)
+            FileOpen(canale_o, FileName, OpenMode.Output)
+            While Not EOF(canale_i)
+                PrintLine(canale_o, LineInput(canale_i))
+            End While
 
-
-        FileClose(canale_i)
-        FileClose(canale_o)
+        Finally
+            FileClose(canale_i)
+            FileClose(canale_o)
+        End Try
         Return esito
 
     End Function

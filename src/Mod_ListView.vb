@@ -232,10 +232,11 @@ Module Mod_ListView
 
 
             .Columns.Add(" ", 100, HorizontalAlignment.Center)
-            ' adatta_ListView reads RSElenco.Fields.Count, so RSElenco must still hold the query
-            ' just loaded.
-            adatta_ListView(griglia, Frm)
+            ' The list is in report view before adatta_ListView sizes its columns, as the sizing
+            ' works only there. adatta_ListView reads RSElenco.Fields.Count, so RSElenco must still
+            ' hold the query just loaded.
             .View = View.Details
+            adatta_ListView(griglia, Frm)
             .Visible = True
         End With
         With griglia

@@ -257,7 +257,7 @@ Module Text
         CtrlDataTxt = ""
         D = ""
         If Trim(Dta.Text) <> "" Then
-            If Len(Dta.Text) > 2 AndAlso (Dta.Text(2) <> "/" Or Dta.Text(2) = "-") Then
+            If Len(Dta.Text) > 2 AndAlso (Dta.Text(2) <> "/" And Dta.Text(2) <> "-") Then
                 D = Mid(Dta.Text, 1, 2) & "/" & Mid(Dta.Text, 3, 2) & "/" & Mid(Dta.Text, 5)
             Else
                 D = Dta.Text
@@ -306,7 +306,8 @@ Module Text
         End If
         Select Case Tipo
             Case 0
-                If T.Text = "" Then T.Text = "0"
+                ' A lone minus sign is no number yet, and counts as empty.
+                If T.Text = "" Or T.Text = "-" Then T.Text = "0"
                 If NDec <> 0 Then
                     D = Math.Round(CDbl(T.Text), NDec)
                     S = ""
