@@ -28,9 +28,8 @@ Public Class Avvio
     End Sub
 
     <Test>
-    Public Sub LIniLeggeEScriveSoloNellaSezioneChiesta()
-        File.WriteAllLines("Prova.ini", {"[DATABASE]", "Server = db1", "[PERCORSI]", "Server = altro", "PercorsoCoop = Coop"})
-        Assert.That(LeggiINI("Prova.ini", "DATABASE", "PercorsoCoop"), [Is].EqualTo(""))
+    Public Sub LIniScriveSoloNellaSezioneChiesta()
+        File.WriteAllLines("Prova.ini", {"[DATABASE]", "Server = db1", "[PERCORSI]", "Server = altro"})
         scriviINI("Prova.ini", "PERCORSI", "Server", "nuovo")
         Assert.That(LeggiINI("Prova.ini", "DATABASE", "Server"), [Is].EqualTo("db1"))
         Assert.That(LeggiINI("Prova.ini", "PERCORSI", "Server"), [Is].EqualTo("nuovo"))

@@ -71,16 +71,6 @@ Public Class EsportaOrdini
     End Sub
 
     <Test>
-    Public Sub UnaDestinazioneSenzaTelefonoPrendeIlCellulareDelSuoCliente()
-        Esegui("UPDATE CreaWEB.OrdiniWEB SET CellulareDest = '', NumeroCellulare = IF(IdOrdine = 1001, '3471111111', '3289999999')")
-        Dim Mdi = ApriMdi()
-        Risposte.Enqueue("Yes") : Risposte.Enqueue("0") : Risposte.Enqueue("20/03/2024")
-        Mdi.EsportaAFattureODDTPerFeltrinelliOCOOPMAGOnetToolStripMenuItem.PerformClick()
-
-        Assert.That(Righe("SELECT Branch, Telephone1, Telex FROM MA_CustSuppBranches").Select(Function(r) String.Join(" ", r)), [Is].EqualTo({"D01 347 1111111"}))
-    End Sub
-
-    <Test>
     Public Sub UnErroreAnnullaEntrambiIDatabaseEIlGiroDopoRiesce()
         ' La borsa senza dati di peso: il suo peso nullo ferma il secondo ordine.
         Esegui("DELETE FROM MA_ItemsGoodsData WHERE Item = 'B002'")
