@@ -3,7 +3,7 @@ Public Class FrmCerca
     Dim caricato As Boolean = False
     Dim RiAttivazione As Boolean
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmCerca_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ComboTipo.Items.Clear()
         If tipoDatoGriglia(0) = 1 Then
             ComboTipo.Items.Add("Che inizia per...")

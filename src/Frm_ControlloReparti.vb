@@ -6,15 +6,15 @@ Partial Public Class Frm_ControlloReparti
         Dim Rs As ADODB.Recordset
         Dim Rs1 As ADODB.Recordset
         Dim sSQL As String
-        Dim AppEcxel As Object
+        Dim AppExcel As Object
         Dim Row As Integer
         Dim col As Integer
         Dim NumeroNegozi As Integer
         Dim NumeroLinee As Integer
 
         Cursor.Current = Cursors.WaitCursor
-        AppEcxel = CreateObject("Excel.application")
-        AppEcxel.Workbooks.Add
+        AppExcel = CreateObject("Excel.application")
+        AppExcel.Workbooks.Add
         Rs = New Recordset
         Rs1 = New Recordset
         'Carico intestazione Negozi
@@ -23,7 +23,7 @@ Partial Public Class Frm_ControlloReparti
         While Not Rs.EOF
             ' Column 1 holds the line labels, so store IdNegozio N goes in column N + 1.
             Col = Rs.Fields("IdNegozio").Value + 1
-            AppEcxel.cells(1, col).Formula = Rs.Fields("Negozio").Value
+            AppExcel.cells(1, col).Formula = Rs.Fields("Negozio").Value
             Rs.MoveNext()
         End While
         Rs.Close()
@@ -31,15 +31,15 @@ Partial Public Class Frm_ControlloReparti
         'Carico intestazione Linee
         NumeroNegozi = Col
         NumeroLinee = 11
-        AppEcxel.Cells(2, 1).Formula = "Accessori esteri"
-        AppEcxel.Cells(3, 1).Formula = "Accessori italiani"
-        AppEcxel.Cells(4, 1).Formula = "Indumenti"
-        AppEcxel.Cells(5, 1).Formula = "Video"
-        AppEcxel.Cells(6, 1).Formula = "Abbonamenti"
-        AppEcxel.Cells(8, 1).Formula = "Libri Bompiani"
-        AppEcxel.Cells(9, 1).Formula = "Libri Crea"
-        AppEcxel.Cells(10, 1).Formula = "Periodici ISG"
-        AppEcxel.Cells(11, 1).Formula = "Gongyo Crea"
+        AppExcel.Cells(2, 1).Formula = "Accessori esteri"
+        AppExcel.Cells(3, 1).Formula = "Accessori italiani"
+        AppExcel.Cells(4, 1).Formula = "Indumenti"
+        AppExcel.Cells(5, 1).Formula = "Video"
+        AppExcel.Cells(6, 1).Formula = "Abbonamenti"
+        AppExcel.Cells(8, 1).Formula = "Libri Bompiani"
+        AppExcel.Cells(9, 1).Formula = "Libri Crea"
+        AppExcel.Cells(10, 1).Formula = "Periodici ISG"
+        AppExcel.Cells(11, 1).Formula = "Gongyo Crea"
 
         'carico le quantità 
         sSQL = "Select IdNegozio, IdLinea, Sum(Importo) as Importo 
@@ -56,7 +56,7 @@ Order by IdNegozio, IdLinea"
             ' VAT total. For example, IdLinea 5 goes to row 6 and IdLinea 6 goes to row 8.
             If Row > 6 Then Row = Row + 1
             Col = Rs.Fields("IdNegozio").Value + 1
-            AppEcxel.cells(Row, col).Formula = Rs.Fields("Importo").Value
+            AppExcel.cells(Row, col).Formula = Rs.Fields("Importo").Value
             Rs.MoveNext()
             ' This keeps the form responsive while cells are written one at a time.
             Application.DoEvents()
@@ -65,37 +65,37 @@ Order by IdNegozio, IdLinea"
             For row = 2 To NumeroLinee
                 ' Empty cells read back as 0, so every blank store and line cell gets an explicit
                 ' "0".
-                If AppEcxel.Cells(row, col).Value = 0 Then AppEcxel.Cells(row, col).Value = "0"
+                If AppExcel.Cells(row, col).Value = 0 Then AppExcel.Cells(row, col).Value = "0"
             Next row
         Next Col
         For Col = 6 To NumeroNegozi
             For row = 2 To NumeroLinee
-                If AppEcxel.Cells(row, col).Value = 0 Then AppEcxel.Cells(row, col).Value = "0"
+                If AppExcel.Cells(row, col).Value = 0 Then AppExcel.Cells(row, col).Value = "0"
             Next row
         Next Col
-        AppEcxel.Columns(1).ColumnWidth *= 2
-        AppEcxel.Cells(7, 1).Formula = "Totale IVA"
-        AppEcxel.Cells(12, 1).Formula = "Totale Es. Art. 74"
-        AppEcxel.Cells(13, 1).Formula = "Totale reparti"
-        AppEcxel.Cells(14, 1).Formula = "Incasso giornaliero"
+        AppExcel.Columns(1).ColumnWidth *= 2
+        AppExcel.Cells(7, 1).Formula = "Totale IVA"
+        AppExcel.Cells(12, 1).Formula = "Totale Es. Art. 74"
+        AppExcel.Cells(13, 1).Formula = "Totale reparti"
+        AppExcel.Cells(14, 1).Formula = "Incasso giornaliero"
         For col = 2 To NumeroNegozi
             ' These are R1C1 relative formulas. Row 7 sums rows 2 to 6, row 12 sums rows 8 to 11,
             ' and row 13 adds row 7 and row 12.
-            AppEcxel.Cells(7, col).Formula = "=Sum(R[-5]C:R[-1]C)"
-            AppEcxel.Cells(12, col).Formula = "=Sum(R[-4]C:R[-1]C)"
-            AppEcxel.Cells(13, col).Formula = "=R[-6]C+R[-1]C"
-            AppEcxel.Cells(14, col).Formula = "0"
+            AppExcel.Cells(7, col).Formula = "=Sum(R[-5]C:R[-1]C)"
+            AppExcel.Cells(12, col).Formula = "=Sum(R[-4]C:R[-1]C)"
+            AppExcel.Cells(13, col).Formula = "=R[-6]C+R[-1]C"
+            AppExcel.Cells(14, col).Formula = "0"
         Next
         Rs.Close()
         ' spese accessorie
         sSQL = "Select Sum(Importo) as Importo from ValroMex.dbo.tblSpeseAccessorie where Year(Data) = " & Lunedì.ToString("yyyy") & " and Month(Data) = " & Lunedì.ToString("MM") & " and Negozio = " & ComboBox1.SelectedIndex + 1 & " Group By IdLinea order by IdLinea"
         Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
-        AppEcxel.Cells(16, 1).Formula = "Spese accessorie"
+        AppExcel.Cells(16, 1).Formula = "Spese accessorie"
         ' The chosen store's charges go in its own column, IdNegozio + 1, as above.
         If Not Rs.EOF Then
-            AppEcxel.Cells(16, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
+            AppExcel.Cells(16, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
             Rs.MoveNext()
-            If Not Rs.EOF Then AppEcxel.Cells(17, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
+            If Not Rs.EOF Then AppExcel.Cells(17, ComboBox1.SelectedIndex + 2).Formula = Rs.Fields("Importo").Value
         End If
         Rs.Close()
 
@@ -103,7 +103,7 @@ Order by IdNegozio, IdLinea"
         ' riporto gli importi anche per giorni
         Dim NomeFoglio As String
         NomeFoglio = "Riepilogo mensile"
-        AppEcxel.Sheets(1).Name = NomeFoglio
+        AppExcel.Sheets(1).Name = NomeFoglio
         sSQL = "Select * from ValroMex.dbo.tblNegozi"
         ' Store rows come through Rs1 because Rs is reopened and closed for each store inside this
         ' loop. Reusing Rs here would lose the store being read.
@@ -111,20 +111,20 @@ Order by IdNegozio, IdLinea"
         While Not Rs1.EOF
             ' The sheet added after the last one becomes active, so the unqualified Cells calls
             ' below write to it.
-            AppEcxel.activeworkbook.Sheets.Add(after:=AppEcxel.activeworkbook.Sheets(AppEcxel.activeworkbook.Sheets.Count)).Name = Rs1.Fields("Negozio").Value
-            AppEcxel.Cells(2, 1).Formula = "Accessori esteri"
-            AppEcxel.Cells(3, 1).Formula = "Accessori italiani"
-            AppEcxel.Cells(4, 1).Formula = "Indumenti"
-            AppEcxel.Cells(5, 1).Formula = "Video"
-            AppEcxel.Cells(6, 1).Formula = "Abbonamenti"
-            AppEcxel.Cells(8, 1).Formula = "Libri Bompiani"
-            AppEcxel.Cells(9, 1).Formula = "Libri Crea"
-            AppEcxel.Cells(10, 1).Formula = "Periodici ISG"
-            AppEcxel.Cells(11, 1).Formula = "Gongyo Crea"
-            AppEcxel.Columns(1).ColumnWidth *= 2
+            AppExcel.activeworkbook.Sheets.Add(after:=AppExcel.activeworkbook.Sheets(AppExcel.activeworkbook.Sheets.Count)).Name = Rs1.Fields("Negozio").Value
+            AppExcel.Cells(2, 1).Formula = "Accessori esteri"
+            AppExcel.Cells(3, 1).Formula = "Accessori italiani"
+            AppExcel.Cells(4, 1).Formula = "Indumenti"
+            AppExcel.Cells(5, 1).Formula = "Video"
+            AppExcel.Cells(6, 1).Formula = "Abbonamenti"
+            AppExcel.Cells(8, 1).Formula = "Libri Bompiani"
+            AppExcel.Cells(9, 1).Formula = "Libri Crea"
+            AppExcel.Cells(10, 1).Formula = "Periodici ISG"
+            AppExcel.Cells(11, 1).Formula = "Gongyo Crea"
+            AppExcel.Columns(1).ColumnWidth *= 2
             ' Day d goes in column d + 1, so columns 2 to 32 hold days 1 to 31.
             For col = 1 To 31
-                AppEcxel.Cells(1, col + 1).Formula = col
+                AppExcel.Cells(1, col + 1).Formula = col
             Next
             sSQL = "Select Day(Data) as Giorno, IdNegozio, IdLinea, Sum(Importo) as Importo  from ValroMex.dbo.tblIncassi where Year(Data) = " & Lunedì.ToString("yyyy") & " and Month(Data) = " & Lunedì.ToString("MM") & " and IdNegozio = " & Rs1.Fields("IdNegozio").Value & " Group By Day(Data), IdNegozio, IdLinea Order by Day(Data), IdNegozio, IdLinea"
             Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
@@ -132,14 +132,14 @@ Order by IdNegozio, IdLinea"
                 Row = Rs.Fields("IdLinea").Value + 1
                 If Row > 6 Then Row = Row + 1
                 col = Rs.Fields("Giorno").Value + 1
-                AppEcxel.cells(Row, col).Formula = Rs.Fields("Importo").Value
+                AppExcel.cells(Row, col).Formula = Rs.Fields("Importo").Value
                 Rs.MoveNext()
             End While
             Rs.Close()
             ' Only stores 5 and 10 get an extra-charges block, and each has its own row labels.
             If Rs1.Fields("IdNegozio").Value = 5 Then
-                AppEcxel.Cells(15, 1).Formula = "Sp.accessorie esenti"
-                AppEcxel.Cells(16, 1).Formula = "Sp.accessorie con IVA"
+                AppExcel.Cells(15, 1).Formula = "Sp.accessorie esenti"
+                AppExcel.Cells(16, 1).Formula = "Sp.accessorie con IVA"
                 sSQL = "Select Day(Data) as Giorno, Negozio, IdLinea, Importo  from ValroMex.dbo.tblSpeseAccessorie where Year(Data) = " & Lunedì.ToString("yyyy") & " and Month(Data) = " & Lunedì.ToString("MM") & " and Negozio = 5"
                 Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
                 While Not Rs.EOF
@@ -147,20 +147,20 @@ Order by IdNegozio, IdLinea"
                     ' 16.
                     Row = Rs.Fields("IdLinea").Value + 15
                     col = Rs.Fields("Giorno").Value + 1
-                    AppEcxel.cells(Row, col).Formula = Rs.Fields("Importo").Value
+                    AppExcel.cells(Row, col).Formula = Rs.Fields("Importo").Value
                     Rs.MoveNext()
                 End While
                 Rs.Close()
             End If
             If Rs1.Fields("IdNegozio").Value = 10 Then
-                AppEcxel.Cells(15, 1).Formula = "Gift card"
-                AppEcxel.Cells(16, 1).Formula = "Sp.accessorie con IVA"
+                AppExcel.Cells(15, 1).Formula = "Gift card"
+                AppExcel.Cells(16, 1).Formula = "Sp.accessorie con IVA"
                 sSQL = "Select Day(Data) as Giorno, Negozio, IdLinea, Importo  from ValroMex.dbo.tblSpeseAccessorie where Year(Data) = " & Lunedì.ToString("yyyy") & " and Month(Data) = " & Lunedì.ToString("MM") & " and Negozio = 10"
                 Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
                 While Not Rs.EOF
                     Row = Rs.Fields("IdLinea").Value + 15
                     col = Rs.Fields("Giorno").Value + 1
-                    AppEcxel.cells(Row, col).Formula = Rs.Fields("Importo").Value
+                    AppExcel.cells(Row, col).Formula = Rs.Fields("Importo").Value
                     Rs.MoveNext()
                 End While
                 Rs.Close()
@@ -169,10 +169,10 @@ Order by IdNegozio, IdLinea"
         End While
         Rs1.Close()
 
-        AppEcxel.Sheets("Riepilogo mensile").Activate
+        AppExcel.Sheets("Riepilogo mensile").Activate
         ' Excel stays open and visible for the user. Only this reference is released.
-        AppEcxel.visible = True
-        AppEcxel = Nothing
+        AppExcel.visible = True
+        AppExcel = Nothing
         Cursor.Current = Cursors.Default
     End Sub
 End Class

@@ -303,7 +303,7 @@ Public Class Frm_Utenti
         Rinuncia()
     End Sub
 
-    Private Sub Frm_Test_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Utenti_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The form sees the function keys before the focused TextBox does.
         Me.KeyPreview = True
         Me.GroupBox1.Visible = True
@@ -351,7 +351,7 @@ Public Class Frm_Utenti
     ''' Each shortcut acts only while its button is visible, so the keys follow whichever panel is
     ''' shown.
     ''' </summary>
-    Private Sub Frm_Test_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub Frm_Utenti_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If Me.CmdFine.Visible = True And e.KeyCode = 121 Then 'F10
             Me.Close()
         End If

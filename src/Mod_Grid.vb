@@ -47,7 +47,7 @@ Module Mod_Grid
   End Sub
 
   Public Sub GrdCtrlDati(ByVal Grd As BaiqiSoft.GridControl.MstGrid, ByVal Colonna As Byte, ByVal Riga As Integer)
-    Dim guy As String = ""
+    Dim Zeri As String = ""
 
     Dim T As String
     Dim I As Integer
@@ -62,16 +62,16 @@ Module Mod_Grid
           Grd.Cell(Riga, Colonna).SetFocus()
           Exit Sub
         Else
-          guy = "0"
+          Zeri = "0"
           If GrdTipo(Colonna) - 100 > 0 Then
             Dim P As Double
             P = CDbl(T)
-            guy = ""
+            Zeri = ""
             ' One zero per decimal: type 103 gives "0.000", so 12.5 shows as 12.500.
             For I = 0 To GrdTipo(Colonna) - 100 - 1
-              guy = guy & "0"
+              Zeri = Zeri & "0"
             Next I
-            Dim V = "0." & guy
+            Dim V = "0." & Zeri
             Grd.Cell(Riga, Colonna).Text = Format(P, V)
           End If
         End If
