@@ -11,7 +11,6 @@ Module BarCode128
     ''' </summary>
     Dim BINVAL As String = ""
     Dim BINARYLength As Integer
-    Dim bmpBarcode As Bitmap
 
     ''' <summary>
     ''' Returns the full module pattern for Input: margin and start B, 11 modules per character, 11
@@ -635,7 +634,6 @@ Module BarCode128
         Next
 
         Dim XX As Integer = X
-        Dim YY As Integer = 0
 
         ' Width and centring follow the same rule as on screen: lines of width Spessore placed
         ' Spessore apart, so neighbouring bars meet.

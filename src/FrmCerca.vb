@@ -1,6 +1,5 @@
 Public Class FrmCerca
 
-    Dim caricato As Boolean = False
     Dim RiAttivazione As Boolean
 
     Private Sub FrmCerca_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -11,20 +11,11 @@ Partial Public Class FrmMDI
 
         Dim RecApp As New ADODB.Recordset
         Dim RecDoc As New ADODB.Recordset
-        Dim RecOrd As New ADODB.Recordset
         Dim RecArticoli As New ADODB.Recordset
 
-        Dim DescOrder As String = ""
 
-        Dim vbTab As String = Chr(9)
 
-        Dim Data_Ora As String = Format(Now, "yyyy-MM-dd") & "T" & Format(Now, "hh:mm:ss")
 
-        Dim MaxCol As Integer = 0
-        Dim Crd As Integer = 0
-        Dim Totale As Double = 0
-        Dim FiltroRif As String = " ,"""""
-        Dim RifOrdine As String = ""
         Dim Countprog As Integer = 0
 
         Dim FlPrimoOrdine As Boolean = True
@@ -44,7 +35,6 @@ Partial Public Class FrmMDI
         Dim CodArticolo As String = ""
 
         Dim Sconto1 As Double = 0
-        Dim NoteArt As String = ""
         Dim WDiscount As Double = 0
 
         Dim FlErrore As Boolean
@@ -52,40 +42,26 @@ Partial Public Class FrmMDI
         Dim Cliente_Prec As String = ""
         Dim Destinazione_Prec As String = ""
 
-        Dim Kit_No As Long = 0
 
         Dim FlTuttiIVA22 As Boolean = True
 
-        Dim CodFiscale As String = "0022"
-        Dim CodEntità As String = "IMM"
 
         Dim Reparto As String = ""
 
         Dim RifOrdNum As String = ""
         Dim IDOrdine As String = ""
-        Dim TipoClie As String = ""
-        Dim TipoDest As String = ""
-        Dim ProtocolloContratto As String = ""
 
-        Dim MyFileDDTMago As String = Format(Now(), "yyyyMMdd_HHmmss") & ".txt"
 
-        Dim IDOrd As Integer = 1
         Dim ChiaveDDT, ChiaveCliente As Long
         Dim DataGenDD As Date
         Dim Annosede As Integer = 0
-        Dim DataOggi As Date = CDate(Oggi())
 
         Dim DescrArticolo As String = ""
         Dim CommessaCli As String = ""
         Dim SupplierRef As String = ""
-        Dim ImportoTot As Double = 0
-        Dim ImportoDocTot As Double = 0
         Dim FlRegistroIVA As Boolean = False
-        Dim FlSendFISCO As Boolean = False
 
-        Dim NoteCliente As String = ""
 
-        Dim Modulo As Long = 7733248
         Dim fn As Integer = 2
         Dim Messaggio As String
         Dim FileName As String = "Messaggi.txt"

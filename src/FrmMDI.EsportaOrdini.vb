@@ -29,49 +29,31 @@ Partial Public Class FrmMDI
         Dim rs1 As New ADODB.Recordset
         Dim rs2 As New ADODB.Recordset
 
-        Dim sEAN = ""
         Dim i As String
-        Dim Sep As String = vbTab
-        Dim wTimbro As String = Format(Now, "yyyy-MM-dd") & "T" & Format(Now, "hh:mm:ss")
-        Dim TotRighe As Integer = 0
         Const TotColonne As Integer = 39
         Dim p As Integer
-        Dim TotOrdine As Double = 0
-        Dim NotInvoiceable As String = " ,""" & """"
-        Dim PayMast As Integer
         Dim Paym As String = ""
-        Dim Charge As Integer = 0
         Dim FinalDoc As Boolean = True
         Dim BancaAzienda As String = ""
         Dim CodOffset As String = ""
-        Dim Prezzo As Double = 0
-        Dim PrezzoSC As Double
         Dim PrezzoNetto As Double
         Dim Pes_netto As Double = 0
         Dim Pes_lordo As Double = 0
         Dim NetWeight As Double = 0
         Dim GrossWeight As Double = 0
         Dim SC As String = ""
-        Dim Taxable As Double
         Dim TaxCode As String = ""
         Dim NumArt As String = ""
-        Dim TotGenerale As Double = 0
-        Dim TotGeneraleIva As Double = 0
-        Dim Imp As Double
         Dim Aliquota As Double
         Dim Banca As String = ""
-        Dim Cin1 As String = ""
         Dim Cin2 As String = ""
         Dim Sconto As Double
         Dim ScontoIP As Double = 0
         Dim Listino As Double
         Dim CodArt As String
-        Dim cond As String
-        Dim Banka As String
         Dim CodOff As String = ""
         Dim NrDocInt As Long = 0
         Dim FirstDoc As Boolean = True
-        Dim CCr As String = "0022"
         Dim CCl As String = "IMM"
         Dim FileMac As String = ""
         Dim FileDir As String = ""
@@ -82,20 +64,12 @@ Partial Public Class FrmMDI
         Dim Numeratore As Long
         Dim NumeratoreRighe As Integer = 0
         Dim OraOrdine As Date
-        Dim tmpOra As Date
         Dim tmpCin1 As String = ""
         Dim tmpCin2 As String = ""
         Dim tmpIdOrdine As Long = 0
-        Dim iNum As Integer
-        Dim cT As Date = Oggi()
-        Dim colname As String = ""
         Dim SalesPerson As String = ""
-        Dim PercProvv As Double = 0
-        Dim ProvCons As Double = 0
         Dim Carriere As Boolean = False
         Dim Espresso As Boolean = False
-        Dim FileXMS As String = ""
-        Dim Bundle As String
         Dim Reparto As String = ""
 
 
@@ -122,7 +96,6 @@ Partial Public Class FrmMDI
 
         OraOrdine = rsEsp.Fields("Today").Value & " " & rsEsp.Fields("Time").Value
 
-        Dim myTime As Integer = Year(OraOrdine)
 
         rsEsp.Close()
 

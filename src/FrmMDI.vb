@@ -142,14 +142,6 @@ Partial Public Class FrmMDI
     Friend WithEvents MnuInputInventario As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuIDInventario As System.Windows.Forms.ToolStripMenuItem
 
-    ''' <summary>
-    ''' Dim at class level makes this thread Private to the form, and it stays Nothing until
-    ''' assigned. Code that runs on it must not touch the controls declared here directly, because
-    ''' Windows Forms controls belong to the thread that created them. Reach them through Invoke or
-    ''' BeginInvoke instead.
-    ''' </summary>
-    Dim LoadingThread As System.Threading.Thread
-
     Public Sub New()
         MyBase.New()
         'Chiamata richiesta da Progettazione Windows Form.

@@ -45,9 +45,6 @@ Partial Public Class Frm_ControlloReparti
             RsTmp = New ADODB.Recordset
             RsTmpDett = New ADODB.Recordset
 
-            Dim ImportoBasePerCodBilancio(36) As Double
-            Dim IdDett(36) As Long
-            Dim ImportiParziali(100) As Double
 
             Dim ImportoTotDare As Double
 
@@ -60,12 +57,10 @@ Partial Public Class Frm_ControlloReparti
 
             Dim r As Integer
             Dim tot As Double
-            Dim quotaLavorazione As Double
             Dim ImportoRiga As Double
             Dim IdUltimaRigaDett As Integer
 
             Dim NomeContoIVA As String
-            Dim NumeroNextDoc As String
 
             'Per la riga iva
             Dim ImponibileAliquota22 As Double
@@ -86,7 +81,7 @@ Partial Public Class Frm_ControlloReparti
             ' Val reads only a dot as decimal separator, so the comma is replaced first: "1234,50"
             ' becomes 1234.5. Val stops at the first character it cannot read, and an empty cell
             ' gives 0.
-            ImportoTotDare = Val(Grd3.Cell(3, Grd.CurrentColIndex).Text.ToString.Replace(",", "."))
+            ImportoTotDare = Val(Grd3.Cell(3, Grd.CurrentColIndex).Text.Replace(",", "."))
 
             r = 0
             ImportoRiga = 0
@@ -255,7 +250,7 @@ Partial Public Class Frm_ControlloReparti
             For riga As Integer = 1 To 10
                 'LEGGI IMPORTO
                 '-----------------------------------------------
-                ImportoRiga = Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.ToString.Replace(",", "."))
+                ImportoRiga = Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.Replace(",", "."))
 
                 ' Row 6 is never posted. Rows 1–4 hold gross amounts at 22% and row 5 at 4%. Rows
                 ' 7–10 are posted as entered, with no VAT split, and count as out of scope.
@@ -268,19 +263,19 @@ Partial Public Class Frm_ControlloReparti
                         ' VAT is the gross cell value minus the rounded net, not net times 22%, so
                         ' net plus VAT gives back the gross to the cent. Example: 10.00 / 1.22 =
                         ' 8.1967, rounded to 8.20, so VAT is 1.80.
-                        tot = tot + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+                        tot = tot + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
                         ImponibileAliquota22 += ImportoRiga
 
-                        IvaAliquota22 = IvaAliquota22 + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+                        IvaAliquota22 = IvaAliquota22 + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
                     ElseIf riga = 5 Then
                         ' Same split at 4%: 10.40 / 1.04 = 10.00 net, 0.40 VAT.
                         ImportoRiga = ImportoRiga / 1.04
                         ImportoRiga = Math.Round(ImportoRiga, 2)
 
-                        tot = tot + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+                        tot = tot + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
                         ImponibileAliquota4 += ImportoRiga
 
-                        IvaAliquota4 = IvaAliquota4 + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+                        IvaAliquota4 = IvaAliquota4 + (Val(Grd.Cell(riga, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
                     Else
                         FuoriCampoIvaAliquotaF_C += ImportoRiga
                     End If
@@ -379,10 +374,10 @@ Partial Public Class Frm_ControlloReparti
                 End If
             Next
 
-            ImportoRiga += Val(Grd3.Cell(0, Grd.CurrentColIndex).Text.ToString.Replace(",", "."))
+            ImportoRiga += Val(Grd3.Cell(0, Grd.CurrentColIndex).Text.Replace(",", "."))
             ' This amount alone drives the F.C. tax detail line and its monthly summary further
             ' down.
-            importoRiga28100001 = Val(Grd3.Cell(0, Grd.CurrentColIndex).Text.ToString.Replace(",", "."))
+            importoRiga28100001 = Val(Grd3.Cell(0, Grd.CurrentColIndex).Text.Replace(",", "."))
 
             If ImportoRiga <> 0 Then
                 r = r + 1
@@ -442,14 +437,14 @@ Partial Public Class Frm_ControlloReparti
 
             ' Grd3 row 1 is a gross amount at 22%. Its net and VAT join the 22% totals used by the
             ' VAT line and the tax register. Example: 61.00 / 1.22 = 50.00 net, 11.00 VAT.
-            ImportoRiga = Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.ToString.Replace(",", "."))
+            ImportoRiga = Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.Replace(",", "."))
             ImportoRiga = ImportoRiga / 1.22
             ImportoRiga = Math.Round(ImportoRiga, 2)
 
-            tot = tot + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+            tot = tot + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
             ImponibileAliquota22 += ImportoRiga
 
-            IvaAliquota22 = IvaAliquota22 + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.ToString.Replace(",", ".")) - ImportoRiga)
+            IvaAliquota22 = IvaAliquota22 + (Val(Grd3.Cell(1, Grd.CurrentColIndex).Text.Replace(",", ".")) - ImportoRiga)
 
             If ImportoRiga <> 0 Then
                 r = r + 1

@@ -48,7 +48,7 @@ Group By IdNegozio, IdLinea
 Order by IdNegozio, IdLinea"
         ' The multi-line literal contains CR LF pairs. They are turned into spaces so the query is
         ' sent as one line.
-        sSQL = sSQL.Replace(Chr(13) & Chr(10), " ")
+        sSQL = sSQL.Replace(vbCrLf, " ")
         Rs.Open(sSQL, Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         While Not Rs.EOF
             Row = Rs.Fields("IdLinea").Value + 1

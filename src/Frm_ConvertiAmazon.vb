@@ -85,7 +85,7 @@ Public Class Frm_ConvertiAmazon
         Dim Query As String
 
         ' Doubled apostrophes keep an item code that contains a quote inside the SQL literal.
-        Query = " Select * from XX_Items_Amazon where Item = '" & Replace(CStr(Grd.Cell(Grd.CurrentRowIndex, 0).Text), "'", "''") & "'"
+        Query = " Select * from XX_Items_Amazon where Item = '" & Replace(Grd.Cell(Grd.CurrentRowIndex, 0).Text, "'", "''") & "'"
 
         ' Lock type 3 (optimistic) is needed because this recordset is updated or deleted below.
         Call RsTab.Open(Query, Db, 0, 3)

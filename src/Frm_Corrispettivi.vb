@@ -4,7 +4,6 @@ Public Class Frm_Corrispettivi
 
     Private Lunedì As Date
     Dim PrimoGiro As Boolean = True
-    Dim Arrotondamento(10) As Double
     Dim Modifica As Boolean
     Dim IdNegozio As Integer
 

@@ -9,28 +9,23 @@ Public Class Frm_ImportaCoop
 
 
     Private Sub CmdNuovo_Click(sender As Object, e As EventArgs) Handles CmdNuovo.Click
-        Dim Sql As String
         Dim DataOrdine As String
         Dim Negozio As String
         Dim NOrdine As String
 
-        Dim Rs As New ADODB.Recordset
         Dim m_Rs As New ADODB.Recordset
         Dim Rs1 As New ADODB.Recordset 'XX_ItemsCambioCodice
 
         Dim Appx As Object
         Dim svBook As Excel.Workbook
-        Dim Esiste As Boolean
         Dim Prova
         Dim I As Integer
 
         Dim Foglio As Excel.Worksheet
         Dim Riga As Integer = 1
-        Dim Appoggio
         Dim Carattere As Integer
         Dim Trovato As Integer
         Dim Rng As Excel.Range
-        Dim R As Integer
         Dim Flag As Boolean
         Dim Codice
         Dim Messaggio As String

@@ -1,8 +1,6 @@
 Public Class Frm_Utenti
     Inherits System.Windows.Forms.Form
 
-    Dim Enter As Boolean
-    Dim TipoRicerca As Integer
     Dim Rs As New ADODB.Recordset
     Dim LIndex As Integer
     Dim NuovoRecord As Boolean
@@ -37,9 +35,7 @@ Public Class Frm_Utenti
     End Sub
 
     Private Sub Registra()
-        Dim Sql As String
         Dim Pos As Integer
-        Dim Record As String
         ' There is one slot for each TextBox of GroupBox2, in Controls order. All slots start True
         ' so unused ones pass the check. More than 101 TextBoxes would overrun the array.
         Dim controllo(100) As Boolean
@@ -148,7 +144,6 @@ Public Class Frm_Utenti
             If TypeOf c Is TextBox Then Riempio_Campo(c, Rs)
         Next
 
-        Dim RsNuovo As New ADODB.Recordset
         ' A record loaded from the table counts as existing, which allows Cancella.
         NuovoRecord = False
         Exit Sub
@@ -209,7 +204,6 @@ Public Class Frm_Utenti
                             DataBaseXXX
         Dim MyConnection As New SqlClient.SqlConnection(strConn)
         Dim DBAdapter As SqlClient.SqlDataAdapter
-        Dim Ri As Integer
         Dim PosColonna As Integer
         Dim ex As Exception
 
@@ -275,8 +269,7 @@ Public Class Frm_Utenti
         Dim iKey As Integer
 
         iKey = Asc(e.KeyChar)
-        ' 13 is the Enter key.
-        If iKey = 13 Then
+        If iKey = Keys.Enter Then
             SelezionaRigaGriglia()
         End If
 
@@ -352,7 +345,7 @@ Public Class Frm_Utenti
     ''' shown.
     ''' </summary>
     Private Sub Frm_Utenti_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If Me.CmdFine.Visible = True And e.KeyCode = 121 Then 'F10
+        If Me.CmdFine.Visible = True And e.KeyCode = Keys.F10 Then
             Me.Close()
         End If
 
@@ -361,15 +354,15 @@ Public Class Frm_Utenti
             Nuovo()
         End If
 
-        If Me.CmdCancella.Visible = True And e.KeyCode = 114 Then 'F3
+        If Me.CmdCancella.Visible = True And e.KeyCode = Keys.F3 Then
             Cancella()
         End If
 
-        If Me.CmdRinuncia.Visible = True And e.KeyCode = 118 Then 'F7
+        If Me.CmdRinuncia.Visible = True And e.KeyCode = Keys.F7 Then
             Rinuncia()
         End If
 
-        If Me.CmdRegistra.Visible = True And e.KeyCode = 120 Then 'F9
+        If Me.CmdRegistra.Visible = True And e.KeyCode = Keys.F9 Then
             Registra()
         End If
     End Sub

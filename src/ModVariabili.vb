@@ -172,12 +172,12 @@ Module ModVariabili
         ' a posting made at the same time waits here and cannot read the same numbers.
         Db.Execute("Update MA_IDNumbers set LastId = LastId where CodeType = 3801095")
         Db.Execute("Update MA_NonFiscalNumbers set LastDocNo = LastDocNo where CodeType = 3735558")
-        RS.Open("Select * from MA_IDNumbers where CodeType = 3801095", Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, 1)
+        RS.Open("Select * from MA_IDNumbers where CodeType = 3801095", Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdText)
         JournalEntryId = RS!LastId
         RS.Close()
         ' A counter row for the posting year must already exist; an empty result makes reading
         ' LastDocNo fail.
-        RS.Open("Select * from MA_NonFiscalNumbers where CodeType = 3735558 and BalanceYear = " & CInt(DtaReg.Substring(6, 4)), Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, 1)
+        RS.Open("Select * from MA_NonFiscalNumbers where CodeType = 3735558 and BalanceYear = " & CInt(DtaReg.Substring(6, 4)), Db, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdText)
 
         NrDocumNC = RS!LastDocNo
 

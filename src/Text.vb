@@ -88,7 +88,7 @@ Module Text
         Dim Tag As String
         Tag = T.Tag
         Dim Valo = Tag.Split(",")
-        Select Case CStr(Valo(3))
+        Select Case Valo(3)
             Case "S"
                 T.TextAlign = Windows.Forms.HorizontalAlignment.Left
             Case "D"
@@ -229,7 +229,7 @@ Module Text
         Dim R As Boolean
         R = GetKeyState(VK_INSERT)
 
-        If R = False And KeyAscii <> 8 Then
+        If R = False And KeyAscii <> Keys.Back Then
             If c.SelectionLength <= 1 Then 'Move one character to right selecting next char.
                 Dim Carattere As String
                 Carattere = Mid(c.Text, c.SelectionStart + 1, 1)
